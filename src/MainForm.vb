@@ -1,0 +1,109 @@
+Partial Public Class MainForm
+    Inherits System.Windows.Forms.Form
+
+#Region " Windows Form Designer generated code "
+
+    ''' <summary>
+    ''' WithEvents lets Handles clauses bind to these fields. Assigning another control to a field
+    ''' moves its handlers to the new instance and unhooks the old one.
+    ''' </summary>
+    Friend WithEvents StatusLabel As System.Windows.Forms.Label
+    Friend WithEvents SaveButton As System.Windows.Forms.Button
+    ''' <summary>
+    ''' Shadows hides Form.CancelButton, so Me.CancelButton in this class means this Button field,
+    ''' not the form's cancel-button property. Assigning it here does not make Escape click this
+    ''' button; that needs MyBase.CancelButton.
+    ''' </summary>
+    Friend Shadows WithEvents CancelButton As System.Windows.Forms.Button
+    Friend WithEvents ResetButton As System.Windows.Forms.Button
+    Friend WithEvents RefreshButton As System.Windows.Forms.Button
+    Friend WithEvents CloseButton As System.Windows.Forms.Button
+    Friend WithEvents SearchTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents FilterGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents FilterLabel As System.Windows.Forms.Label
+    Friend WithEvents DetailsGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents SummaryGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents SummaryTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents SummaryLabel As System.Windows.Forms.Label
+    Friend WithEvents ApplyButton As System.Windows.Forms.Button
+    Friend WithEvents ClearButton As System.Windows.Forms.Button
+    Friend WithEvents PrintButton As System.Windows.Forms.Button
+    Friend WithEvents ExportButton As System.Windows.Forms.Button
+    Friend WithEvents ImportButton As System.Windows.Forms.Button
+    ''' <summary>
+    ''' Shadows hides the Boolean Form.HelpButton, which shows the title-bar help button.
+    ''' Me.HelpButton here is this Button, so the title-bar setting can only be reached through
+    ''' MyBase.HelpButton.
+    ''' </summary>
+    Friend Shadows WithEvents HelpButton As System.Windows.Forms.Button
+    Friend WithEvents OptionsGroupBox As System.Windows.Forms.GroupBox
+    ''' <summary>
+    ''' This is the older DataGrid, not DataGridView. It binds through DataSource and DataMember and
+    ''' styles columns through TableStyles, so DataGridView code will not work on it unchanged.
+    ''' </summary>
+    Friend WithEvents ResultsGrid As System.Windows.Forms.DataGrid
+    Friend WithEvents ResultsLabel As System.Windows.Forms.Label
+    Friend WithEvents EnableCheckBox As System.Windows.Forms.CheckBox
+    ''' <summary>
+    ''' MainMenu and MenuItem are the older menu classes. They are attached through the form's Menu
+    ''' property, not MainMenuStrip, and MenuItem raises Click rather than the ToolStripItem events.
+    ''' </summary>
+    Friend WithEvents MainMenuBar As System.Windows.Forms.MainMenu
+    Friend WithEvents FileMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents OpenMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents EditMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents ExitMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents NewMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents SaveMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents BrowseButton As System.Windows.Forms.Button
+    Friend WithEvents StopButton As System.Windows.Forms.Button
+    Friend WithEvents ConnectButton As System.Windows.Forms.Button
+    Friend WithEvents DeleteButton As System.Windows.Forms.Button
+    Friend WithEvents EditButton As System.Windows.Forms.Button
+    Friend WithEvents AddButton As System.Windows.Forms.Button
+    Friend WithEvents HistoryGrid As System.Windows.Forms.DataGrid
+    Friend WithEvents DetailGrid As System.Windows.Forms.DataGrid
+    Friend WithEvents DetailLabel As System.Windows.Forms.Label
+    Friend WithEvents NameTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents EmailTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents EmailLabel As System.Windows.Forms.Label
+    Friend WithEvents NameLabel As System.Windows.Forms.Label
+    Friend WithEvents PhoneLabel As System.Windows.Forms.Label
+    Friend WithEvents AddressLabel As System.Windows.Forms.Label
+    Friend WithEvents ShowButton As System.Windows.Forms.Button
+    Friend WithEvents PhoneTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents AddressTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ContactGroupBox As System.Windows.Forms.GroupBox
+    Friend WithEvents CityTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ZipTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents CountryTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents StateTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents CityLabel As System.Windows.Forms.Label
+    Friend WithEvents ZipLabel As System.Windows.Forms.Label
+    Friend WithEvents CountryLabel As System.Windows.Forms.Label
+    Friend WithEvents StateLabel As System.Windows.Forms.Label
+    Friend WithEvents CompanyLabel As System.Windows.Forms.Label
+    Friend WithEvents NotesLabel As System.Windows.Forms.Label
+    Friend WithEvents NotesTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents CompanyTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents TitleTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents FaxTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents MobileTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents WebsiteTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents FirstNameTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents LastNameTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents MiddleNameTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents SuffixTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents PrefixTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents BirthdayTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents BirthdayLabel As System.Windows.Forms.Label
+    Friend WithEvents TitleLabel As System.Windows.Forms.Label
+    Friend WithEvents FaxLabel As System.Windows.Forms.Label
+    Friend WithEvents MobileLabel As System.Windows.Forms.Label
+    Friend WithEvents SettingsMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents HelpMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents AboutMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents ScanButton As System.Windows.Forms.Button
+#End Region
+
+End Class
