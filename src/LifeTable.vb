@@ -35,6 +35,47 @@ Public Class LifeTable
     Private Ssap1() As Double = New Double(6) {0, 40.454, 37.067, 32.556, 29.64, 28.395, 22.661}
     Private Sbinomial As ProbabilityCalculator = New ProbabilityCalculator()          '確率分布関数
 
+    Public Function CalculateWeightsBonus() As ArrayList
+        'Make Percent table
+
+        Dim Ly As Integer
+        Dim Ltn(6) As Double
+        Dim Lta As Double
+        Dim Lout As New ArrayList
+
+        'Clear
+        For Ly = 1 To 6
+            Ltn(Ly) = 1
+        Next
+
+        For Ly = 1 To 6
+            ' One binomial term per bonus over Coefficient11 games: R7, B7, Y7 and REG counts
+            ' against Ssb3, Ssb2, Ssap3 and Ssap2.
+            Ltn(Ly) *= ((1 - (1 / Ssb3(Ly))) ^ (Coefficient11 - Coefficient1)) * ((1 / Ssb3(Ly)) ^ Coefficient1)
+            Ltn(Ly) *= ((1 - (1 / Ssb2(Ly))) ^ (Coefficient11 - Coefficient2)) * ((1 / Ssb2(Ly)) ^ Coefficient2)
+            Ltn(Ly) *= ((1 - (1 / Ssap3(Ly))) ^ (Coefficient11 - Coefficient3)) * ((1 / Ssap3(Ly)) ^ Coefficient3)
+            Ltn(Ly) *= ((1 - (1 / Ssap2(Ly))) ^ (Coefficient11 - Coefficient4)) * ((1 / Ssap2(Ly)) ^ Coefficient4)
+        Next
+
+        Lta = 0       'Sum
+
+        For Ly = 1 To 6
+            Lta += Ltn(Ly)
+        Next
+
+        'Make Rate
+        For Ly = 1 To 6
+            Ltn(Ly) = Ltn(Ly) / Lta * 100
+        Next
+
+        Lout.Clear()
+        For Ly = 1 To 6
+            Lout.Add(Ltn(Ly))
+        Next
+
+        Return Lout
+    End Function
+
     Public Function CalculateWeightsFirst() As ArrayList
         'Make Percent table
 

@@ -21,7 +21,7 @@ Partial Public Class MainForm
     Dim _playerGridBinder As GridFormatter
     Dim _rivalGridBinder As GridFormatter
     Public CurrentSetting As String
-    Public LicenseCode As Integer
+    Public LicenseCode As Integer = 323
     Public LicenseLine As String
     Public Database As AccessDatabase
     Public Logger As SqlDataAccess
@@ -31,7 +31,7 @@ Partial Public Class MainForm
     ''' Each bet handler plays one call of PlaySpins and charges a fixed cost: 1 coin at index 100,
     ''' 5 at 500 and 10 at 1000. The three handlers differ only in these two numbers.
     ''' </summary>
-    Private Sub OnSmallBetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles uk.Click, StopButton.Click
+    Private Sub OnSmallBetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles CancelButton.Click, StopButton.Click
         Try
             _selectedIndex = 100
             ' With LicenseCode 323, GameState is marked finished before the spins are played.
@@ -67,7 +67,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OnMediumBetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ul.Click, ConnectButton.Click
+    Private Sub OnMediumBetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ResetButton.Click, ConnectButton.Click
         Try
             _selectedIndex = 500
             If LicenseCode = 323 Then
@@ -102,7 +102,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OnLargeBetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles um.Click, DeleteButton.Click
+    Private Sub OnLargeBetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles RefreshButton.Click, DeleteButton.Click
         Try
             _selectedIndex = 1000
             If LicenseCode = 323 Then
@@ -147,7 +147,7 @@ Partial Public Class MainForm
             ContactGroupBox.Visible = True
             ' The true setting is marked red before scoring, so the player sees the answer whether
             ' the guess was right or not.
-            Select Case AppSettings.[Shared].ru
+            Select Case AppSettings.[Shared].Confidence
                 Case "1"
                     ApplyButton.BackColor = Color.Red
                 Case "2"
@@ -169,14 +169,14 @@ Partial Public Class MainForm
             guess = CInt(Mid(CType(sender, System.Windows.Forms.Button).Name, 7, 1)) - 1
             ' A correct guess banks the coins left into _savedTotal. A wrong guess zeroes them,
             ' and the row below stores the value after that change.
-            If guess = CDbl(AppSettings.[Shared].ru) Then
+            If guess = CDbl(AppSettings.[Shared].Confidence) Then
                 _savedTotal = _savedTotal + _coinsLeft
             Else
                 _coinsLeft = 0
             End If
             ' The & operator binds looser than arithmetic, so IntValue2 - 1 is worked out as a
             ' number first. For example, a counter of 501 is stored as 500.
-            str = "INSERT INTO GAME VALUES (" & AppSettings.IntValue1 & "," & AppSettings.IntValue2 - 1 & "," & guess & "," & AppSettings.[Shared].ru & "," & _coinsLeft & "," & _savedTotal & ")"
+            str = "INSERT INTO GAME VALUES (" & AppSettings.IntValue1 & "," & AppSettings.IntValue2 - 1 & "," & guess & "," & AppSettings.[Shared].Confidence & "," & _coinsLeft & "," & _savedTotal & ")"
             Database.ExecuteUpdate(str)
             ' The six guess buttons stay disabled after a guess. The bet handlers turn them back
             ' on only while _isDirty is False.
@@ -254,11 +254,11 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OnExitClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles vg.Click
+    Private Sub OnExitClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles OpenMenuItem.Click
         Me.Close()
     End Sub
 
-    Private Sub OnOpenDetailsClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles vj.Click
+    Private Sub OnOpenDetailsClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles NewMenuItem.Click
         Try
             Dim detailsForm As New ProbabilityTableForm
             detailsForm.StartPosition = FormStartPosition.CenterScreen
@@ -368,7 +368,7 @@ Partial Public Class MainForm
             AppSettings.IntValue7 = 0
             AppSettings.IntValue6 = 0
             _gameMode = "KA"
-            AppSettings.[Shared].cp = True
+            AppSettings.[Shared].IsSeeded = True
             Dim count As Integer
             Dim str As String = "SELECT COUNT(*) FROM KAT"
             count = CInt(Database.QueryScalar(str))
@@ -442,7 +442,7 @@ Partial Public Class MainForm
             ' already includes them.
             AppSettings.IntValue7 = AppSettings.IntValue7 + AppSettings.IntValue5
             str2 = "INSERT INTO KAT (PLAYER,PNO,GNO,COIN,TCOIN,CONF,REASON,PARAM,C1) VALUES "
-            str2 = str2 & "('P'," & AppSettings.IntValue1 & "," & AppSettings.IntValue2 - 1 & "," & AppSettings.IntValue5 & "," & AppSettings.IntValue7 & "," & AppSettings.[Shared].ru & ",'" & str & "',0,'0')"
+            str2 = str2 & "('P'," & AppSettings.IntValue1 & "," & AppSettings.IntValue2 - 1 & "," & AppSettings.IntValue5 & "," & AppSettings.IntValue7 & "," & AppSettings.[Shared].Confidence & ",'" & str & "',0,'0')"
             ' When FlagOne is True, rows go to Logger instead of Database. The simulation sets
             ' this flag.
             If AppSettings.FlagOne = True Then
@@ -481,10 +481,10 @@ Partial Public Class MainForm
 
     Private Sub AdvanceGame(ByVal setting As Integer)
         Try
-            ' ru is set before cw is called, so cw works on the new round's setting.
+            ' Confidence is set before ResetCounters is called, so it works on the new round's setting.
             AppSettings.IntValue1 = AppSettings.IntValue1 + 1
-            AppSettings.[Shared].ru = CStr(setting)
-            AppSettings.[Shared].cw()
+            AppSettings.[Shared].Confidence = CStr(setting)
+            AppSettings.[Shared].ResetCounters()
             ' IntValue2 must be 1 here, because the guess handler uses that value to refuse
             ' guesses before any spin.
             AppSettings.IntValue2 = 1
@@ -503,7 +503,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OnRunSimulationClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles vz.Click
+    Private Sub OnRunSimulationClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ShowButton.Click
         Dim roundNo As Integer
         Dim player As New SoundPlayer
         Try
@@ -543,8 +543,8 @@ Partial Public Class MainForm
                 Beep()
                 trial = (trial + 1)
             Loop While trial <= 1
-            player.PlayRepeated(SoundPlayer.SoundKind.Fanfare, 1)
-            player.PlayRepeated(SoundPlayer.SoundKind.Coin, 5)
+            player.PlayRepeated(SoundPlayer.SoundKind.Notify, 1)
+            player.PlayRepeated(SoundPlayer.SoundKind.Ding, 5)
             AppSettings.FlagOne = False
         Catch ex As System.Exception
             ShowError(ex)
@@ -610,7 +610,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OnClearHistoryClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles vo.Click
+    Private Sub OnClearHistoryClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles EditButton.Click
         Try
             If (MsgBox("履歴を消去しますか？", MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, "履歴削除") = MsgBoxResult.Yes) Then
                 Dim str As String

@@ -43,7 +43,7 @@ Partial Public Class MainForm
         End Try
     End Function
 
-    Private Sub OpenEntryDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles xd.Click
+    Private Sub OpenEntryDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles SettingsMenuItem.Click
         Try
 
             Dim f = New RegistrationForm
@@ -54,7 +54,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OpenDetailDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles xf.Click
+    Private Sub OpenDetailDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles ScanButton.Click
         Try
 
             Dim f = New DetailDialog
@@ -65,7 +65,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OpenAboutDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles vk.Click
+    Private Sub OpenAboutDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaveMenuItem.Click
         Try
 
             Dim f = New AboutForm
@@ -76,7 +76,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OpenManual(ByVal sender As Object, ByVal e As System.EventArgs) Handles vi.Click
+    Private Sub OpenManual(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitMenuItem.Click
         Try
 
             ' The manual path comes from swapping the executable's file name in its full path. The
@@ -90,7 +90,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OpenHelpDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles xg.Click
+    Private Sub OpenHelpDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutMenuItem.Click
         Try
 
             Dim f = New HelpDialog

@@ -4,6 +4,7 @@ Partial Public Class MainForm
 #Region "変数"
     Private _levelChoices As ArrayList
     Private _logBuffer As System.Text.StringBuilder
+    Private Declare Function MoveWindow Lib "user32" (ByVal hWnd As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal nWidth As Integer, ByVal nHeight As Integer, ByVal bRepaint As Integer) As Integer
 
     '確率計算用
 
@@ -32,7 +33,7 @@ Partial Public Class MainForm
                 Call Rnd(-1)
                 Call Randomize(123)
             End If
-            AppSettings.[Shared].LoadData(".\data\eva.dat")
+            AppSettings.[Shared].ParseSpecFile(".\data\eva.dat")
             Call Randomize()
             AppSettings.UpperBound = CInt(Rnd() * 10000)
             ' Listed high to low, so the first entry, level 6, is selected by default.
@@ -68,7 +69,7 @@ Partial Public Class MainForm
         Dim ex As Exception
         Try
             Cursor.Current = Cursors.WaitCursor
-            AppSettings.[Shared].AutoPlay = False
+            AppSettings.[Shared].IsSeeded = False
             Call RunSimulation()
             Cursor.Current = Cursors.Default
         Catch ex
@@ -109,7 +110,7 @@ Partial Public Class MainForm
 
             _gameMode = "TR"
             _isDirty = False
-            AppSettings.[Shared].AutoPlay = False
+            AppSettings.[Shared].IsSeeded = False
             Me.SaveButton.Enabled = False
             Me.CancelButton.Enabled = True
             Me.ResetButton.Enabled = True
@@ -129,19 +130,19 @@ Partial Public Class MainForm
             ' rare.
             Select Case CInt(Rnd() * 30)
                 Case 1, 2, 3
-                    AppSettings.[Shared].SettingLevel = 6
+                    AppSettings.[Shared].Confidence = 6
                 Case 4, 5, 6
-                    AppSettings.[Shared].SettingLevel = 5
+                    AppSettings.[Shared].Confidence = 5
                 Case 0, 7, 8, 9
-                    AppSettings.[Shared].SettingLevel = 4
+                    AppSettings.[Shared].Confidence = 4
                 Case 10, 11, 12, 13, 14
-                    AppSettings.[Shared].SettingLevel = 3
+                    AppSettings.[Shared].Confidence = 3
                 Case 15, 16, 17, 18, 19, 20
-                    AppSettings.[Shared].SettingLevel = 2
+                    AppSettings.[Shared].Confidence = 2
                 Case 21, 22, 23, 24, 25, 26, 27, 28, 29
-                    AppSettings.[Shared].SettingLevel = 1
+                    AppSettings.[Shared].Confidence = 1
             End Select
-            Call AdvanceGame(CInt(AppSettings.[Shared].SettingLevel))
+            Call AdvanceGame(CInt(AppSettings.[Shared].Confidence))
             ' _isDirty was cleared above, so the buttons are re-enabled only if AdvanceGame left
             ' it False.
             If _isDirty = False Then
@@ -166,7 +167,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub HandleClearHistory(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearHistoryButton.Click
+    Private Sub HandleClearHistory(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseButton.Click
         Dim ex As Exception
         Try
             Dim answer As MsgBoxResult
@@ -217,7 +218,7 @@ Partial Public Class MainForm
                 ' replays the same spins within this session.
                 Call Randomize(AppSettings.UpperBound + AppSettings.IntValue1)
                 If _gameMode = "KA" Then
-                    AppSettings.[Shared].InitializeReels()
+                    AppSettings.[Shared].FillRandomValues()
                 End If
             End If
             ' E.g. starting at game 1 with 8000 games gives lastGame 8000. KA is capped there.
@@ -244,12 +245,12 @@ Partial Public Class MainForm
                     _itemCount = _itemCount + 1
                     _chanceSpinCount = _chanceSpinCount + 1
                     ' _chanceSpinCount is reset to 0 at every bonus. The 51st spin counted while
-                    ' CurrentMode is "RC" sets ModeCode to "N".
+                    ' CurrentMode is "RC" sets Mode to "N".
                     If _chanceSpinCount = 51 Then
                         If AppSettings.FlagThree Then
                             _logBuffer.Append("---- レイチャンス END ----" & vbCrLf)
                         End If
-                        AppSettings.[Shared].ModeCode = "N"
+                        AppSettings.[Shared].Mode = "N"
                     End If
                 End If
                 If AppSettings.FlagThree Then
@@ -261,11 +262,11 @@ Partial Public Class MainForm
                         _logBuffer.Append(Format(AppSettings.IntValue2, "0000:  ") & Format(AppSettings.IntValue2 - AppSettings.IntValue9, "0000  ") & Format(AppSettings.IntValue5, "+00000  "))
                     End If
                 End If
-                ' Each normal spin costs 3 coins, charged before Spin. The payout is added back
+                ' Each normal spin costs 3 coins, charged before DrawEntry. The payout is added back
                 ' only when the role is not "X". The log line above shows the balance before this
                 ' charge.
                 AppSettings.IntValue5 = AppSettings.IntValue5 - 3
-                AppSettings.[Shared].Spin(AppSettings.IntValue2, role, bonus, payout)
+                AppSettings.[Shared].DrawEntry(AppSettings.IntValue2, role, bonus, payout)
                 If AppSettings.[Shared].CurrentMode = "RC" And role = "X" Then
                     AppSettings.IntValue4 = AppSettings.IntValue4 + 1
                 End If
@@ -293,15 +294,15 @@ Partial Public Class MainForm
                     If AppSettings.FlagThree Then
                         _logBuffer.Append("---- 暴走モード Start ----" & vbCrLf)
                     End If
-                    ' A bonus on the same spin ends with ModeCode "N", replacing this.
-                    AppSettings.[Shared].ModeCode = "BS"
+                    ' A bonus on the same spin ends with Mode "N", replacing this.
+                    AppSettings.[Shared].Mode = "BS"
                 End If
                 If bonus <> "X" Then
                     ' The log's second column is the game minus IntValue9, i.e. games since the
                     ' last bonus.
                     AppSettings.IntValue9 = AppSettings.IntValue2
                     _chanceSpinCount = 0
-                    ' RunBonusSequence always ends by setting ModeCode to "N", so the REG chance
+                    ' RunBonusSequence always ends by setting Mode to "N", so the REG chance
                     ' mode has to be set after it returns. Setting "RC" before the call would be
                     ' overwritten.
                     Call RunBonusSequence(bonus, 2)
@@ -309,7 +310,7 @@ Partial Public Class MainForm
                         If AppSettings.FlagThree Then
                             _logBuffer.Append("---- レイチャンス Start ----" & vbCrLf)
                         End If
-                        AppSettings.[Shared].ModeCode = "RC"
+                        AppSettings.[Shared].Mode = "RC"
                     End If
                 End If
                 If AppSettings.IntValue2 <= 10000 Then
@@ -378,25 +379,25 @@ Partial Public Class MainForm
             If shouldRefresh Then
                 Me.TextBox11.Text = AppSettings.IntValue2
                 Me.TextBox2.Text = AppSettings.IntValue5
-                Me.TextBox3.Text = AppSettings.[Shared].HitCounts(0)
-                Me.TextBox4.Text = AppSettings.[Shared].HitCounts(1)
-                Me.TextBox5.Text = AppSettings.[Shared].HitCounts(2)
-                Me.TextBox6.Text = AppSettings.[Shared].HitCounts(3)
-                Me.TextBox7.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].HitCounts(0) * 1.0, "0.0"))
-                Me.TextBox8.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].HitCounts(1) * 1.0, "0.0"))
-                Me.TextBox9.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].HitCounts(2) * 1.0, "0.0"))
-                Me.TextBox10.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].HitCounts(3) * 1.0, "0.0"))
-                Me.TextBox12.Text = AppSettings.[Shared].RoleCounts(1)
-                Me.TextBox13.Text = AppSettings.[Shared].RoleCounts(2)
-                Me.TextBox14.Text = AppSettings.[Shared].RoleCounts(3)
-                Me.TextBox15.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].RoleCounts(1) * 1.0, "0.00"))
-                Me.TextBox16.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].RoleCounts(2) * 1.0, "0.00"))
-                Me.TextBox17.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].RoleCounts(3) * 1.0, "0.00"))
-                Me.TextBox18.Text = AppSettings.[Shared].BonusRoleCounts(2)
-                Me.TextBox19.Text = AppSettings.[Shared].BonusRoleCounts(3)
+                Me.TextBox3.Text = AppSettings.[Shared].BonusHits(0)
+                Me.TextBox4.Text = AppSettings.[Shared].BonusHits(1)
+                Me.TextBox5.Text = AppSettings.[Shared].BonusHits(2)
+                Me.TextBox6.Text = AppSettings.[Shared].BonusHits(3)
+                Me.TextBox7.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].BonusHits(0) * 1.0, "0.0"))
+                Me.TextBox8.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].BonusHits(1) * 1.0, "0.0"))
+                Me.TextBox9.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].BonusHits(2) * 1.0, "0.0"))
+                Me.TextBox10.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].BonusHits(3) * 1.0, "0.0"))
+                Me.TextBox12.Text = AppSettings.[Shared].PayoutHits(1)
+                Me.TextBox13.Text = AppSettings.[Shared].PayoutHits(2)
+                Me.TextBox14.Text = AppSettings.[Shared].PayoutHits(3)
+                Me.TextBox15.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].PayoutHits(1) * 1.0, "0.00"))
+                Me.TextBox16.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].PayoutHits(2) * 1.0, "0.00"))
+                Me.TextBox17.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].PayoutHits(3) * 1.0, "0.00"))
+                Me.TextBox18.Text = AppSettings.[Shared].BonusPayoutHits(2)
+                Me.TextBox19.Text = AppSettings.[Shared].BonusPayoutHits(3)
                 ' Bonus ratios divide by IntValue3, the bonus spin counter, not by the game count.
-                Me.TextBox20.Text = FormatRatio(Format(AppSettings.IntValue3 * 1.0 / AppSettings.[Shared].BonusRoleCounts(2) * 1.0, "0.00"))
-                Me.TextBox21.Text = FormatRatio(Format(AppSettings.IntValue3 * 1.0 / AppSettings.[Shared].BonusRoleCounts(3) * 1.0, "0.00"))
+                Me.TextBox20.Text = FormatRatio(Format(AppSettings.IntValue3 * 1.0 / AppSettings.[Shared].BonusPayoutHits(2) * 1.0, "0.00"))
+                Me.TextBox21.Text = FormatRatio(Format(AppSettings.IntValue3 * 1.0 / AppSettings.[Shared].BonusPayoutHits(3) * 1.0, "0.00"))
                 Me.TextBox22.Text = AppSettings.IntValue4
                 ' Spins in chance mode per miss ("X") during chance mode.
                 Me.TextBox23.Text = FormatRatio(Format(_itemCount * 1.0 / AppSettings.IntValue4 * 1.0, "0.00"))
@@ -486,16 +487,16 @@ Partial Public Class MainForm
             End If
             ' Bonus spins run under mode "B". It returns to "N" at the end whatever the mode was
             ' before.
-            AppSettings.[Shared].ModeCode = "B"
+            AppSettings.[Shared].Mode = "B"
             totalPayout = 0
             netGain = 0
-            limit = AppSettings.[Shared].GetBonusLimit(bonusType)
+            limit = AppSettings.[Shared].GetPay(bonusType)
             smallHits = 0
             Do
                 ' Bonus spins charge the bet passed in, 2 from PlaySpins. The logged balance is
                 ' after the bet but before the payout is added at the end of the loop.
                 AppSettings.IntValue5 = AppSettings.IntValue5 - bet
-                AppSettings.[Shared].Spin(AppSettings.IntValue3, role, bonusType, payout)
+                AppSettings.[Shared].DrawEntry(AppSettings.IntValue3, role, bonusType, payout)
                 If AppSettings.IntValue5 < 0 Then
                     If AppSettings.FlagThree Then
                         _logBuffer.Append("--> " & Format(AppSettings.IntValue5, "00000  "))
@@ -542,7 +543,7 @@ Partial Public Class MainForm
                         _logBuffer.Append("---- REG  End----" & vbCrLf)
                 End Select
             End If
-            AppSettings.[Shared].ModeCode = "N"
+            AppSettings.[Shared].Mode = "N"
         Catch ex As Exception
             Call ShowError(ex)
         End Try

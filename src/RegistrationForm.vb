@@ -32,6 +32,17 @@ Public Class RegistrationForm
         End Try
     End Sub
 
+    Private Sub RegisterKeyButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            'ライセンスキーを保持し、ステップ２のアドレスを作る
+            key1 = LicenseKeyBox.Text.Trim
+            url1 = "http://www.slot-trainer.example/entry.cgi?key=" & System.Uri.EscapeDataString(EncodeKey(key1 & "/" & mac2))
+            DownloadLinkLabel.Text = url1
+        Catch ex As Exception
+            Call msg(ex)
+        End Try
+    End Sub
+
     Private Sub DownloadLinkLabel_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles DownloadLinkLabel.LinkClicked
         Try
             'アドレスを取得する
@@ -119,9 +130,9 @@ Public Class RegistrationForm
                 FileClose(fn)
                 Dim sqlstr As String
                 sqlstr = "DELETE FROM PARAMS WHERE ITEM='LC'"
-                f1.Database.ic(sqlstr)
+                f1.Database.ExecuteUpdate(sqlstr)
                 sqlstr = "INSERT INTO PARAMS VALUES ('LC','" & Replace(key2, "'", "''") & "')"
-                f1.Database.ic(sqlstr)
+                f1.Database.ExecuteUpdate(sqlstr)
                 f1.LicenseCode = 114
                 StatusLabel.Text = "登録が終了しました。勝男くんが動作します。"
             Else

@@ -89,7 +89,7 @@ Public Class GameRound
                 '区間Bの表示
                 If AppSettings.IntValue2 >= 600 And AppSettings.IntValue2 Mod 100 = 0 Then
 
-                    value = AppSettings.[Shared].cd(AppSettings.[Shared].cl.IndexOf("B"))
+                    value = AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("B"))
 
                     ' Even and odd hundreds keep separate baselines, IntValue11 and IntValue10, so
                     ' each checkpoint is compared with the value stored two checkpoints (200
@@ -251,7 +251,7 @@ Public Class GameRound
                     str = "INSERT INTO KAT (PLAYER,PNO,GNO,COIN,TCOIN,CONF,REASON,PARAM,C1) VALUES "
                     ' Single quotes in text are doubled so they stay inside the SQL literal.
                     ' Numbers go in through CStr without quotes.
-                    str = str & "('P'" & "," & CStr(AppSettings.IntValue1) & "," & CStr(AppSettings.IntValue2 - 1) & "," & CStr(AppSettings.IntValue5) & "," & CStr(AppSettings.IntValue7) & "," & AppSettings.[Shared].ru & _
+                    str = str & "('P'" & "," & CStr(AppSettings.IntValue1) & "," & CStr(AppSettings.IntValue2 - 1) & "," & CStr(AppSettings.IntValue5) & "," & CStr(AppSettings.IntValue7) & "," & AppSettings.[Shared].Confidence & _
                                 ",'" & Replace(Me.judgeText, "'", "''") & "'" & ",0,'" & "0" & "')"
 
                 Case "K"
@@ -260,7 +260,7 @@ Public Class GameRound
                     If Me.owner.LicenseCode = 114 Then
                         AppSettings.IntValue6 = AppSettings.IntValue6 + AppSettings.IntValue5
                         str = "INSERT INTO KAT (PLAYER,PNO,GNO,COIN,TCOIN,CONF,REASON,PARAM,C1) VALUES "
-                        str = str & "('K'" & "," & CStr(AppSettings.IntValue1) & "," & CStr(AppSettings.IntValue2) & "," & CStr(AppSettings.IntValue5) & "," & CStr(AppSettings.IntValue6) & "," & AppSettings.[Shared].ru & _
+                        str = str & "('K'" & "," & CStr(AppSettings.IntValue1) & "," & CStr(AppSettings.IntValue2) & "," & CStr(AppSettings.IntValue5) & "," & CStr(AppSettings.IntValue6) & "," & AppSettings.[Shared].Confidence & _
                         ",'" & Replace(Me.judgeText, "'", "''") & "'" & "," & CStr(AppSettings.LowerBound) & ",'" & Replace(Me.owner.CurrentSetting, "'", "''") & "')"
 
                     End If
@@ -270,9 +270,9 @@ Public Class GameRound
             'kat書き込み
             If AppSettings.FlagOne = True Then
                 ' FlagOne sends each statement to exactly one of the two receivers.
-                Me.owner.Logger.bj(str)
+                Me.owner.Logger.ExecuteCommand(str)
             Else
-                Me.owner.Database.ic(str)
+                Me.owner.Database.ExecuteUpdate(str)
             End If
 
         Catch ex As Exception
@@ -296,17 +296,17 @@ Public Class GameRound
                 Me.Stats.Coefficient11 = AppSettings.IntValue2
 
                 '各数値を格納－－－
-                Me.Stats.Coefficient1 = AppSettings.[Shared].cc(AppSettings.[Shared].cm.IndexOf("R7"))
-                Me.Stats.Coefficient2 = AppSettings.[Shared].cc(AppSettings.[Shared].cm.IndexOf("B7"))
-                Me.Stats.Coefficient3 = AppSettings.[Shared].cc(AppSettings.[Shared].cm.IndexOf("Y7"))
-                Me.Stats.Coefficient4 = AppSettings.[Shared].cc(AppSettings.[Shared].cm.IndexOf("REG"))
-                Me.Stats.Coefficient5 = AppSettings.[Shared].cd(AppSettings.[Shared].cl.IndexOf("B"))
-                Me.Stats.Coefficient6 = AppSettings.[Shared].cd(AppSettings.[Shared].cl.IndexOf("S"))
-                Me.Stats.Coefficient7 = AppSettings.[Shared].cd(AppSettings.[Shared].cl.IndexOf("C"))
+                Me.Stats.Coefficient1 = AppSettings.[Shared].BonusHits(AppSettings.[Shared].Bonuses.IndexOf("R7"))
+                Me.Stats.Coefficient2 = AppSettings.[Shared].BonusHits(AppSettings.[Shared].Bonuses.IndexOf("B7"))
+                Me.Stats.Coefficient3 = AppSettings.[Shared].BonusHits(AppSettings.[Shared].Bonuses.IndexOf("Y7"))
+                Me.Stats.Coefficient4 = AppSettings.[Shared].BonusHits(AppSettings.[Shared].Bonuses.IndexOf("REG"))
+                Me.Stats.Coefficient5 = AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("B"))
+                Me.Stats.Coefficient6 = AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("S"))
+                Me.Stats.Coefficient7 = AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("C"))
                 ''－－－
 
                 'リスト各種作成－－－
-                Me.RowMain = Me.Stats.jt()
+                Me.RowMain = Me.Stats.CalculateWeightsBonus()
                 Me.RowB = Me.Stats.CalculatePercentages("B", AppSettings.IntValue2, CInt(Me.Stats.Coefficient5))
                 Me.RowSc = Me.Stats.CalculatePercentages("SC", AppSettings.IntValue2, CInt(Me.Stats.Coefficient6 + Me.Stats.Coefficient7))
                 ''終了－－－
@@ -314,13 +314,13 @@ Public Class GameRound
 
                 '合成変数に格納－－－
                 Me.Stats.Coefficient12 = AppSettings.IntValue3  '参照G数
-                Me.Stats.Coefficient8 = AppSettings.[Shared].ce(AppSettings.[Shared].cl.IndexOf("S"))
-                Me.Stats.Coefficient9 = AppSettings.[Shared].ce(AppSettings.[Shared].cl.IndexOf("C"))
+                Me.Stats.Coefficient8 = AppSettings.[Shared].BonusPayoutHits(AppSettings.[Shared].Payouts.IndexOf("S"))
+                Me.Stats.Coefficient9 = AppSettings.[Shared].BonusPayoutHits(AppSettings.[Shared].Payouts.IndexOf("C"))
 
                 Me.RowThird = Me.Stats.CalculateWeightsFirst()
 
                 ' Each REG counts as 50, so 4 REG gives 200.
-                Me.Stats.Coefficient13 = AppSettings.[Shared].cc(AppSettings.[Shared].cm.IndexOf("REG")) * 50 '参照REG出玉
+                Me.Stats.Coefficient13 = AppSettings.[Shared].BonusHits(AppSettings.[Shared].Bonuses.IndexOf("REG")) * 50 '参照REG出玉
                 Me.Stats.Coefficient10 = AppSettings.IntValue4
                 Me.RowFourth = Me.Stats.CalculateWeightsSecond()
 
@@ -358,7 +358,7 @@ Public Class GameRound
                     ' 13.658 = 24.532, and with the 0.95 margin it is 23.3054.
                     limit = 0.1273 * AppSettings.IntValue2 - 13.658
 
-                    If AppSettings.[Shared].cd(AppSettings.[Shared].cl.IndexOf("B")) <= limit * 0.95 Then
+                    If AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("B")) <= limit * 0.95 Then
 
                         If Me.CountAboveThreshold() = 0 Then
                             Return "BEL"
@@ -373,7 +373,7 @@ Public Class GameRound
                     ' At 400 games this gives 6.8 − 5.6677 = 1.1323, and 1.0757 after × 0.95.
                     limit = 0.017 * AppSettings.IntValue2 - 5.6677
 
-                    If AppSettings.[Shared].cd(AppSettings.[Shared].cl.IndexOf("S")) + AppSettings.[Shared].cd(AppSettings.[Shared].cl.IndexOf("C")) <= limit * 0.95 Then
+                    If AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("S")) + AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("C")) <= limit * 0.95 Then
 
                         If Me.CountAboveThreshold() = 0 Then
                             Return "S+C"
@@ -387,7 +387,7 @@ Public Class GameRound
                     ' At 1000 games the limit is −0.4513, and at 2000 games it is 1.9487.
                     limit = 0.0024 * AppSettings.IntValue2 - 2.8513
 
-                    If AppSettings.[Shared].cc(AppSettings.[Shared].cm.IndexOf("Y7")) + AppSettings.[Shared].cc(AppSettings.[Shared].cm.IndexOf("REG")) <= limit * 1 Then
+                    If AppSettings.[Shared].BonusHits(AppSettings.[Shared].Bonuses.IndexOf("Y7")) + AppSettings.[Shared].BonusHits(AppSettings.[Shared].Bonuses.IndexOf("REG")) <= limit * 1 Then
 
                         If Me.CountAboveThreshold() = 0 Then
                             Return "Y7+REG"

@@ -1,0 +1,26 @@
+Public Class HelpDialog
+
+    Public Sub New()
+        MyBase.New()
+
+        'この呼び出しは Windows フォーム デザイナで必要です。
+        InitializeComponent()
+
+    End Sub
+
+    Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        SeedTextBox.Text = AppSettings.UpperBound
+        FixDiceCheckBox.Checked = AppSettings.FlagFour
+    End Sub
+
+    Private Sub SetButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetButton.Click
+        ' PlaySpins seeds each round from UpperBound plus the round number. A seed that is not a
+        ' number leaves it as it was.
+        If IsNumeric(SeedTextBox.Text) Then
+            AppSettings.UpperBound = CDbl(SeedTextBox.Text)
+        End If
+        AppSettings.FlagFour = FixDiceCheckBox.Checked
+        Me.Close()
+    End Sub
+
+End Class
