@@ -25,7 +25,8 @@ Partial Public Class MainForm
             dialog.StartPosition = FormStartPosition.CenterScreen
             dialog.ShowDialog(Me)
             If AppSettings.FlagTwo = False Then
-                Me.Close()
+                ' Posted, as Mono fails on closing a form with a menu inside its Load.
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
             End If
             Call CheckLicense()
             Logger.BuildConnectionString("SILK", "SLOT")
@@ -352,7 +353,8 @@ Partial Public Class MainForm
             FileOpen(fileNo, ".\data\demelog.txt", OpenMode.Output, OpenAccess.Write)
             Print(fileNo, _logBuffer.ToString())
             FileClose(fileNo)
-            notepad = Process.Start("notepad.exe", ".\data\demelog.txt")
+            ' The quotes keep the backslashes when the command line is split by a Unix shell's rules.
+            notepad = Process.Start("notepad.exe", """.\data\demelog.txt""")
             ' MainWindowHandle is read only after Notepad is idle for input, so the window can be
             ' moved.
             notepad.WaitForInputIdle()
