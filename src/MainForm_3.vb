@@ -126,9 +126,9 @@ Partial Public Class MainForm
             AppSettings.IntValue8 = 8000
             _coinsLeft = 100
             Me.SearchTextBox.Text = _coinsLeft
-            ' Rnd() * 30 rounded by CInt gives 0 to 30, and 0 has only half the width of the
-            ' others. Levels 6 and 5 each take 3 values and level 1 takes 9, so high levels are
-            ' rare.
+            ' Rnd() * 30 rounded by CInt gives 0 to 30, and 0 and 30 have only half the width of
+            ' the others. Levels 6 and 5 each take 3 values and level 1 takes 10, so high levels
+            ' are rare.
             Select Case CInt(Rnd() * 30)
                 Case 1, 2, 3
                     AppSettings.[Shared].Confidence = 6
@@ -140,7 +140,7 @@ Partial Public Class MainForm
                     AppSettings.[Shared].Confidence = 3
                 Case 15, 16, 17, 18, 19, 20
                     AppSettings.[Shared].Confidence = 2
-                Case 21, 22, 23, 24, 25, 26, 27, 28, 29
+                Case 21, 22, 23, 24, 25, 26, 27, 28, 29, 30
                     AppSettings.[Shared].Confidence = 1
             End Select
             Call AdvanceGame(CInt(AppSettings.[Shared].Confidence))
