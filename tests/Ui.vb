@@ -58,7 +58,7 @@ Friend Class Ui
         worker.SetApartmentState(ApartmentState.STA)
         worker.Start()
         worker.Join()
-        If failure IsNot Nothing Then Throw New Exception("UI thread failed", failure)
+        If failure IsNot Nothing Then Throw New Exception("UI thread failed; boxes shown: " & String.Join(" | ", ui.Boxes), failure)
         Return ui
     End Function
 
@@ -66,6 +66,8 @@ Friend Class Ui
     Public Function Start() As MainForm
         Dim form As New MainForm
         form.Show()
+        ' The machine in AppSettings outlives the form: it starts in mode N as in a new process.
+        AppSettings.[Shared].Mode = "N"
         Return form
     End Function
 
