@@ -30,7 +30,12 @@ Public Class AboutForm
 
 
     Private Sub WebsiteLink_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles WebsiteLink.LinkClicked
-        System.Diagnostics.Process.Start("http://www.slot-trainer.example/index.htm")
+        ' Where the desktop has no opener for the address, the program's own error box says so.
+        Try
+            System.Diagnostics.Process.Start("http://www.slot-trainer.example/index.htm")
+        Catch ex As Exception
+            MsgBox("エラーが発生しました。" & vbCrLf & "お手数ですがやり直してください。", MsgBoxStyle.Exclamation, "エラー")
+        End Try
     End Sub
 
 End Class
