@@ -44,9 +44,9 @@ Public Class AccessDatabase
             connectionString += "Mode=ReadWrite;"
             connectionString += "Provider=Microsoft.Jet.OLEDB.4.0;"
             connectionString += "USER ID=Admin;"
-            ' An empty password leaves the PWD part out of the connection string.
+            ' An empty password leaves the password part out of the connection string.
             If password <> "" Then
-                connectionString += "MS Access;PWD=" + password
+                connectionString += "Jet OLEDB:Database Password=" + password
             End If
             _connection.ConnectionString = connectionString    '接続文字列
             ' Opening and closing at once makes a bad path or password fail here rather than at

@@ -203,6 +203,8 @@ Public Class SqlDataAccess
             comm.CommandType = CommandType.StoredProcedure
 
             With comm.Parameters
+                ' The command is shared, so an earlier call's parameters are removed first.
+                .Clear()
                 For I = 0 To sp.GetUpperBound(0) - 1
                     .Add(sp(I))
                 Next
@@ -247,6 +249,7 @@ Public Class SqlDataAccess
 
             cnt = theParaArray.Count / 4
             ReDim SPInfos(cnt) '重灌陣列
+            comm.Parameters.Clear()
             For I = 0 To cnt - 1
                 SPInfos(I) = New SqlParameter
                 SPInfos(I).ParameterName = theParaArray.Item(I * 4) 'FIELD NAME

@@ -1,8 +1,9 @@
 ' Stand-in for Microsoft's Jet (Access) OLE DB provider, which Mono's System.Data.OleDb does not
 ' implement (it throws NotImplementedException). Only the members that AccessDatabase calls are
 ' here, and each hands its SQL to SQLite through Mono.Data.Sqlite. The database file is the
-' connection string's Data Source; the rest of the string is not read. App.vbproj compiles this
-' file into the program, where its types win over System.Data's.
+' connection string's Data Source; the rest is held only to the key=value form that the real
+' provider parses. App.vbproj compiles this file into the program, where its types win over
+' System.Data's.
 Imports Mono.Data.Sqlite
 
 Namespace Global.System.Data.OleDb
@@ -18,6 +19,7 @@ Namespace Global.System.Data.OleDb
             Set(ByVal value As String)
                 _connectionString = value
                 For Each part As String In value.Split(";"c)
+                    If part.Trim() <> "" AndAlso part.IndexOf("="c) < 0 Then Throw New ArgumentException("Format of the initialization string does not conform to specification: " & part)
                     If part.Trim().StartsWith("Data Source=", StringComparison.OrdinalIgnoreCase) Then
                         Inner.ConnectionString = "Data Source=" & part.Substring(part.IndexOf("="c) + 1).Trim().Replace("\"c, IO.Path.DirectorySeparatorChar) & ";FailIfMissing=True"
                     End If
