@@ -59,9 +59,9 @@ Public Class ColoredTextColumn
 
 
 
-            ' CDbl throws on empty or non-numeric text, so a null cell with CellFormat set goes to
-            ' the Catch.
-            If CellFormat <> "" Then
+            ' CDbl throws on non-numeric text, which then goes to the Catch; a null cell stays
+            ' empty.
+            If CellFormat <> "" And cellString <> "" Then
                 cellString = Strings.Format(CDbl(cellString), CellFormat)
             End If
 
@@ -79,8 +79,8 @@ Public Class ColoredTextColumn
             End If
 
             ' The marker is read from TableRows by grid row number, so Table must be set and in
-            ' the same row order as the view; a DBNull value throws.
-            CellText = CStr(TableRows.Rows(rowNum).Item(val))
+            ' the same row order as the view; a DBNull value reads as no marker.
+            CellText = TableRows.Rows(rowNum).Item(val).ToString()
 
             ' Codes are case-insensitive, so "[$red" and "[$RED" both give red. Unknown codes keep
             ' the row shading; DKB and BLK switch to white bold text.
@@ -155,7 +155,8 @@ Public Class ColoredTextColumn
 
             format_obj.FormatFlags = StringFormatFlags.NoWrap
 
-            Dim fnt As Font = New Font(FontFamily.GenericSansSerif, 8.25!, styl)
+            ' The grid's own font, in bold for the DKB and BLK markers.
+            Dim fnt As Font = New Font(CType(Me.DataGridTableStyle.DataGrid, Control).Font, styl)
 
             ' Format runs after CellFormat on the already formatted text, and only when it is
             ' numeric.
@@ -168,11 +169,13 @@ Public Class ColoredTextColumn
             ' px from the left edge. Both sit 2 px down.
             Select Case TextBox.TextAlign
                 Case HorizontalAlignment.Right
-                    g.DrawString(cellString, CType(Me.DataGridTableStyle.DataGrid, Control).Font, ForeBrush, Bounds.X + Bounds.Width - 4, Bounds.Y + 2, format_obj)
+                    g.DrawString(cellString, fnt, ForeBrush, Bounds.X + Bounds.Width - 4, Bounds.Y + 2, format_obj)
                 Case Else
-                    g.DrawString(cellString, CType(Me.DataGridTableStyle.DataGrid, Control).Font, ForeBrush, Bounds.X + 4, Bounds.Y + 2, format_obj)
+                    g.DrawString(cellString, fnt, ForeBrush, Bounds.X + 4, Bounds.Y + 2, format_obj)
 
             End Select
+            fnt.Dispose()
+            format_obj.Dispose()
 
 
             ' source.List must be a DataView; setting AllowNew on every paint stops the grid

@@ -209,6 +209,8 @@ Public Class GridFormatter
         ' The grid's DataSource must be a DataTable. Map supplies captions, Disp the Align codes
         ' and Wids the widths.
         Nld = CreateTableStyle(Dgr_Main.DataSource, Map, Disp, Wids)
+        ' Nothing comes back after a format error has been reported; the grid keeps its styles.
+        If Nld Is Nothing Then Exit Sub
 
         ' Clearing before Add keeps the grid from holding two styles with the same mapping name.
         If Dgr_Main.TableStyles.Contains(Nld.MappingName) Then
