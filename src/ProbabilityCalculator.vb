@@ -38,8 +38,8 @@ Public Class ProbabilityCalculator
         Dim fct As Double
         Dim ppx As Double
 
-        ' Lambda is n divided by p, so n=10 and p=2 give lambda 5. e is rounded to 2.71828.
-        dlam = n / p
+        ' Lambda is n times p, so n=10 and p=0.5 give lambda 5. e is rounded to 2.71828.
+        dlam = n * p
         fct = 1
         For i = x To 1 Step -1
             fct *= i

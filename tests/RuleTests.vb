@@ -42,7 +42,8 @@ Public Class RuleTests
         Dim binomial As Double, poisson As Double
         For x As Integer = 0 To 20
             binomial += calculator.BinomialProbability(0.3, 20, x)
-            poisson += calculator.PoissonProbability(4, 20, x)
+            ' 20 trials at 0.2: the mean, lambda, is 4.
+            poisson += calculator.PoissonProbability(0.2, 20, x)
         Next
         Assert.Equal(1.0, binomial, 9)
         Assert.Equal(1.0, poisson, 5)
