@@ -96,12 +96,15 @@ Public Class EvaDataBuilder
         Try
             fileNo = FreeFile()
             FileOpen(fileNo, ".\spec\" & fileName, OpenMode.Input, OpenAccess.Read)
-            For i = 0 To 999
-                specLines(i) = LineInput(fileNo)
-                ' EOF is tested after reading, so the last line is kept and counted in LineCount.
-                If EOF(fileNo) Then Exit For
-            Next
-            FileClose(fileNo)
+            Try
+                For i = 0 To 999
+                    specLines(i) = LineInput(fileNo)
+                    ' EOF is tested after reading, so the last line is kept and counted in LineCount.
+                    If EOF(fileNo) Then Exit For
+                Next
+            Finally
+                FileClose(fileNo)
+            End Try
             LineCount = i + 1
             MacAddress = specLines(0)
             CurrentMode = specLines(1)
@@ -143,13 +146,16 @@ Public Class EvaDataBuilder
         ' Cleared so the emptiness test in the placement loop sees only this file's entries.
         Array.Clear(Table, 0, Table.Length)
         fileNo = FreeFile() : FileOpen(fileNo, path, OpenMode.Input, OpenAccess.Read)
-        For i = 0 To 999
-            specLines(i) = LineInput(fileNo)
-            ' Spaces are stripped because WriteDataFile joins columns with ", ".
-            specLines(i) = Replace(specLines(i), " ", "")
-            If EOF(fileNo) Then Exit For
-        Next
-        FileClose(fileNo)
+        Try
+            For i = 0 To 999
+                specLines(i) = LineInput(fileNo)
+                ' Spaces are stripped because WriteDataFile joins columns with ", ".
+                specLines(i) = Replace(specLines(i), " ", "")
+                If EOF(fileNo) Then Exit For
+            Next
+        Finally
+            FileClose(fileNo)
+        End Try
         LineCount = i + 1
         MacAddress = specLines(0)
         Dim fields() As String
@@ -269,6 +275,9 @@ Public Class EvaDataBuilder
         Dim sql As String
         Dim fields() As String
         Try
+            ' Like the payouts, the bonuses and their pays follow the file being imported.
+            Bonuses.Clear()
+            bonusPays.Clear()
             fields = Split(specLines(index + 1), ",")
             For j = 0 To fields.Length - 1
                 If Bonuses.IndexOf(fields(j)) < 0 Then Bonuses.Add(fields(j))
@@ -276,8 +285,9 @@ Public Class EvaDataBuilder
             BonusCount = fields.Length
             fields = Split(specLines(index + 2), ",")
             For j = 0 To fields.Length - 1 : bonusPays.Add(fields(j)) : Next
-            ' Reads at most 98 rows and stops at the next line beginning with "[".
-            For j = index + 3 To index + 100
+            ' Reads at most 98 rows and stops at the next line beginning with "[" or at the end of
+            ' the file.
+            For j = index + 3 To Math.Min(index + 100, LineCount - 1)
                 If Mid(specLines(j), 1, 1) = "[" Then Exit For
                 fields = Split(specLines(j), ",")
                 If Confidences.IndexOf(fields(0)) < 0 Then Confidences.Add(fields(0))
@@ -312,7 +322,7 @@ Public Class EvaDataBuilder
             Yields.Clear()
             fields = Split(specLines(index + 2), ",")
             For j = 0 To fields.Length - 1 : Yields.Add(fields(j)) : Next
-            For j = index + 3 To index + 100
+            For j = index + 3 To Math.Min(index + 100, LineCount - 1)
                 If Mid(specLines(j), 1, 1) = "[" Then Exit For
                 fields = Split(specLines(j), ",")
                 For k = 0 To PayoutCount - 1
@@ -340,7 +350,7 @@ Public Class EvaDataBuilder
             ' The first line gives the payout name and rate. Rows start two lines later.
             fields = Split(specLines(index + 1), ",")
             payoutName = fields(0) : rate = CInt(fields(1))
-            For j = index + 3 To index + 100
+            For j = index + 3 To Math.Min(index + 100, LineCount - 1)
                 If Mid(specLines(j), 1, 1) = "[" Then Exit For
                 fields = Split(specLines(j), ",")
                 For k = 0 To BonusCount - 1
@@ -359,16 +369,17 @@ Public Class EvaDataBuilder
             sql = "UPDATE TBL SET TBL.N=TBL.N-DBL.N FROM TBL,DBL WHERE  TBL.MODE='" & SqlText(CurrentMode) & "' AND DBL.MAC=TBL.MAC AND DBL.CONF=TBL.CONF AND DBL.BON=TBL.BON AND DBL.KOY='" & SqlText(payoutName) & "' AND TBL.KOY=''"
             result = Link.ExecuteUpdate(sql)
             ' This must run before the insert below, or the new combined rows would be reduced
-            ' too.
-            sql = "UPDATE TBL SET TBL.N=TBL.N-(SELECT SUM(DBL.N) FROM DBL WHERE DBL.MAC=TBL.MAC AND DBL.CONF=TBL.CONF AND DBL.KOY=TBL.KOY) WHERE KOY='" & SqlText(payoutName) & "' AND MODE='" & SqlText(CurrentMode) & "'"
+            ' too. Only this machine's rows that have combined rows are reduced.
+            sql = "UPDATE TBL SET TBL.N=TBL.N-(SELECT SUM(DBL.N) FROM DBL WHERE DBL.MAC=TBL.MAC AND DBL.CONF=TBL.CONF AND DBL.KOY=TBL.KOY) WHERE KOY='" & SqlText(payoutName) & "' AND MODE='" & SqlText(CurrentMode) & "' AND MAC='" & SqlText(MacAddress) & "' AND EXISTS (SELECT * FROM DBL WHERE DBL.MAC=TBL.MAC AND DBL.CONF=TBL.CONF AND DBL.KOY=TBL.KOY)"
             result = Link.ExecuteUpdate(sql)
             sql = "INSERT INTO TBL SELECT MAC,MODE,CONF,KOY,BON,65536/N,N0,N,PAY FROM DBL WHERE KOY='" & SqlText(payoutName) & "' AND N>0"
             result = Link.ExecuteUpdate(sql)
             ' DBL is emptied completely, so each [DBLBIT] section starts from no rows.
             sql = "DELETE FROM DBL"
             result = Link.ExecuteUpdate(sql)
-            ' P is recomputed from the final N for every row. For example, N=100 gives P=655.36.
-            sql = "UPDATE TBL SET P=ROUND(65536.0/N,2) WHERE N>0"
+            ' P is recomputed from the final N for every row of this machine. For example, N=100
+            ' gives P=655.36.
+            sql = "UPDATE TBL SET P=ROUND(65536.0/N,2) WHERE N>0 AND MAC='" & SqlText(MacAddress) & "'"
             result = Link.ExecuteUpdate(sql)
         Catch ex As Exception
             ' The last statement is shown so a failing step can be identified.
