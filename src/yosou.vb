@@ -94,7 +94,8 @@ Public Class GameRound
                     ' Even and odd hundreds keep separate baselines, IntValue11 and IntValue10, so
                     ' each checkpoint is compared with the value stored two checkpoints (200
                     ' games) earlier. At 800 games, 8 Mod 2 = 0, so it reads what was stored at
-                    ' 600.
+                    ' 600. The baseline stored is the bell count, even where value has become the
+                    ' row sum.
                     If (AppSettings.IntValue2 / 100) Mod 2 = 0 Then
                         '偶数回の場合
 
@@ -115,7 +116,7 @@ Public Class GameRound
                         End If
 
                         '経過を格納(偶)
-                        AppSettings.IntValue11 = CInt(value)
+                        AppSettings.IntValue11 = AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("B"))
 
                     Else
                         '奇数の場合
@@ -135,7 +136,7 @@ Public Class GameRound
                         End If
 
                         '経過を格納(奇)
-                        AppSettings.IntValue10 = CInt(value)
+                        AppSettings.IntValue10 = AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("B"))
 
                     End If
                 End If
@@ -572,8 +573,8 @@ Public Class GameRound
 
         Dim count As Integer
         ' The threshold used is 33.3 × 1.03 = 34.299. Each list whose entries 4 and 5 together
-        ' exceed it adds one, so the result is 0 to 5. On an exception this returns 0, which
-        ' satisfies the "= 0" tests of the callers.
+        ' exceed it adds one, so the result is 0 to 5. On an exception this returns 5, so no
+        ' caller takes a failed count for a lack of concentration.
         Dim threshold As Double = 33.3
 
 
@@ -613,6 +614,7 @@ Public Class GameRound
 
         Catch ex As Exception
             Call Me.ShowError(ex)
+            Return 5
         End Try
 
     End Function
@@ -1005,7 +1007,7 @@ Public Class GameRound
 #End Region
     ''' <summary>
     ''' Every routine routes its exceptions here. Functions then return their default value: Nothing
-    ''' for String, 0 for numbers.
+    ''' for String, 0 for numbers, but 5 from CountAboveThreshold.
     ''' </summary>
     Private Sub ShowError(ByVal ex As Exception)
 

@@ -30,6 +30,10 @@ Public Class GameRoundTests
                                  AppSettings.IntValue2 = 1000
                                  Assert.Equal("CONT", rival.CheckLowMean())
                                  AppSettings.IntValue2 = 1100
+                                 ' A list too short to count shows the error and stops nothing.
+                                 rival.RowFourth = Row(25, 25, 25)
+                                 Assert.Equal("CONT", rival.CheckLowMean())
+                                 rival.RowFourth = Row(25, 25, 25, 5, 10, 10)
                                  rival.RowMain = Row(10, 10, 10, 10, 30, 30)
                                  Assert.Equal(1, rival.CountAboveThreshold())
                                  Assert.Equal("CONT", rival.CheckLowMean())
@@ -38,7 +42,7 @@ Public Class GameRoundTests
                                  AppSettings.IntValue2 = 400
                                  Assert.Equal("CONT", rival.CheckLowMeanSecond())
                              End Sub)
-        Assert.Empty(session.Boxes)
+        Assert.Equal(New String() {"エラー:エラーが発生しました。" & vbCrLf & "お手数ですがやり直してください。"}, session.Boxes.ToArray())
     End Sub
 
     <Fact>
@@ -59,6 +63,27 @@ Public Class GameRoundTests
                                  Assert.Equal("勝逃げ", rival.CheckWinEscape())
                                  AppSettings.IntValue2 = 800
                                  Assert.Equal("CONT", rival.CheckWinEscape())
+                             End Sub)
+        Assert.Empty(session.Boxes)
+    End Sub
+
+    <Fact>
+    Public Sub TheBellCheckKeepsTheBellCountAsTheBaselineForTwoHundredGamesOn()
+        Dim session = Ui.Run(Sub(u)
+                                 Dim rival As New GameRound(u.Start(), 0)
+                                 Dim machine = AppSettings.[Shared]
+                                 ' 600 games at a high setting's counts: the bells moved 10 in 200 games,
+                                 ' and the row sum that this sends the check to stops nothing.
+                                 machine.ResetCounters()
+                                 machine.BonusHits(0) = 1 : machine.BonusHits(1) = 1 : machine.BonusHits(2) = 2 : machine.BonusHits(3) = 2
+                                 machine.PayoutHits(1) = 85 : machine.PayoutHits(2) = 7 : machine.PayoutHits(3) = 7
+                                 machine.BonusPayoutHits(2) = 10 : machine.BonusPayoutHits(3) = 6
+                                 AppSettings.IntValue3 = 100 : AppSettings.IntValue4 = 2 : AppSettings.IntValue5 = 0
+                                 AppSettings.IntValue2 = 600
+                                 AppSettings.IntValue11 = 75
+                                 rival.CheckRules()
+                                 Assert.False(rival.Finished)
+                                 Assert.Equal(85, AppSettings.IntValue11)
                              End Sub)
         Assert.Empty(session.Boxes)
     End Sub
