@@ -340,9 +340,12 @@ Partial Public Class MainForm
                 g.DrawLine(Pens.Black, (originX + i), (originY - _chartData(i)), (originX + i), ((originY - _chartData(i)) - 1))
                 g.DrawLine(Pens.Black, (originX + i), (originY - _chartData(i)), (originX + i), (originY - _chartData(i - 1)))
             Next
-            g.Dispose()
         Catch ex As System.Exception
             ShowError(ex)
+        Finally
+            g.Dispose()
+            labelFont.Dispose()
+            dashPen.Dispose()
         End Try
     End Sub
 
@@ -471,9 +474,9 @@ Partial Public Class MainForm
                 LoadRivalHistory()
                 Me.Refresh()
             End If
-            ' This uses IntValue1 - 1 because the round counter was not advanced yet at this
-            ' point.
-            AdvanceGame(CInt(GameState.Dice(AppSettings.IntValue1 - 1)))
+            ' Round n plays dice entry n - 1, so the next round takes entry IntValue1, as
+            ' StartNewGame's first round takes entry 0.
+            AdvanceGame(CInt(GameState.Dice(AppSettings.IntValue1)))
         Catch ex As System.Exception
             ShowError(ex)
         End Try

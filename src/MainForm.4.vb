@@ -48,6 +48,7 @@ Partial Public Class MainForm
 
             Dim f = New RegistrationForm
             f.ShowDialog(Me)
+            f.Dispose()
 
         Catch ex As Exception
             ShowError(ex)
@@ -59,6 +60,7 @@ Partial Public Class MainForm
 
             Dim f = New DetailDialog
             f.ShowDialog(Me)
+            f.Dispose()
 
         Catch ex As Exception
             ShowError(ex)
@@ -70,6 +72,7 @@ Partial Public Class MainForm
 
             Dim f = New AboutForm
             f.ShowDialog(Me)
+            f.Dispose()
 
         Catch ex As Exception
             ShowError(ex)
@@ -95,6 +98,7 @@ Partial Public Class MainForm
 
             Dim f = New HelpDialog
             f.ShowDialog(Me)
+            f.Dispose()
 
         Catch ex As Exception
             ShowError(ex)

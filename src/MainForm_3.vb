@@ -534,7 +534,8 @@ Partial Public Class MainForm
                 AppSettings.IntValue3 = AppSettings.IntValue3 + 1
             Loop While totalPayout <= limit AndAlso Not (startType = "REG" And smallHits = 4)
             If AppSettings.FlagThree Then
-                Select Case bonusType
+                ' startType, as each DrawEntry above has overwritten bonusType.
+                Select Case startType
                     Case "R7"
                         _logBuffer.Append("---- 赤７ End ----" & vbCrLf)
                     Case "B7"
