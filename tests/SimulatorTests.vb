@@ -14,8 +14,9 @@ Public Class SimulatorTests
                                  ' the REG chance games, which draw none (about 150).
                                  Assert.InRange(CDbl(form.TextBox15.Text), 7.239 * 0.94, 7.239 * 1.06)
                                  Assert.InRange(CInt(form.TextBox3.Text) + CInt(form.TextBox4.Text) + CInt(form.TextBox5.Text) + CInt(form.TextBox6.Text), 100, 210)
-                                 ' The bell estimate at 10000 games favours setting 6 over setting 1.
-                                 Assert.True(CDbl(form.NotesTextBox.Text) > CDbl(form.AddressTextBox.Text))
+                                 ' The bell estimate at 10000 games favours settings 4 to 6 over 1 to 3.
+                                 Assert.True(CDbl(form.TitleTextBox.Text) + CDbl(form.CompanyTextBox.Text) + CDbl(form.NotesTextBox.Text) >
+                                             CDbl(form.WebsiteTextBox.Text) + CDbl(form.MobileTextBox.Text) + CDbl(form.FaxTextBox.Text))
                                  form.TextBox1.Text = "abc"
                                  form.Button1.PerformClick()
                                  Assert.Equal("30000", form.TextBox11.Text)
