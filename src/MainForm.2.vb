@@ -42,11 +42,11 @@ Partial Public Class MainForm
 		Me.TextBox23 = New System.Windows.Forms.TextBox()
 		Me.TextBox25 = New System.Windows.Forms.TextBox()
 		Me.StatusLabel = New System.Windows.Forms.Label()
-		Me.SaveButton = New System.Windows.Forms.Button()
-		Me.CancelButton = New System.Windows.Forms.Button()
-		Me.ResetButton = New System.Windows.Forms.Button()
-		Me.RefreshButton = New System.Windows.Forms.Button()
-		Me.CloseButton = New System.Windows.Forms.Button()
+		Me.NextGameButton = New System.Windows.Forms.Button()
+		Me.TrainerBet100Button = New System.Windows.Forms.Button()
+		Me.TrainerBet500Button = New System.Windows.Forms.Button()
+		Me.TrainerBet1000Button = New System.Windows.Forms.Button()
+		Me.TrainerResetButton = New System.Windows.Forms.Button()
 		Me.SearchTextBox = New System.Windows.Forms.TextBox()
 		Me.FilterGroupBox = New System.Windows.Forms.GroupBox()
 		Me.FilterLabel = New System.Windows.Forms.Label()
@@ -66,20 +66,20 @@ Partial Public Class MainForm
 		Me.EnableCheckBox = New System.Windows.Forms.CheckBox()
 		Me.MainMenuBar = New System.Windows.Forms.MainMenu()
 		Me.FileMenuItem = New System.Windows.Forms.MenuItem()
-		Me.OpenMenuItem = New System.Windows.Forms.MenuItem()
-		Me.HelpMenuItem = New System.Windows.Forms.MenuItem()
-		Me.AboutMenuItem = New System.Windows.Forms.MenuItem()
-		Me.EditMenuItem = New System.Windows.Forms.MenuItem()
 		Me.ExitMenuItem = New System.Windows.Forms.MenuItem()
-		Me.NewMenuItem = New System.Windows.Forms.MenuItem()
 		Me.SettingsMenuItem = New System.Windows.Forms.MenuItem()
-		Me.SaveMenuItem = New System.Windows.Forms.MenuItem()
-		Me.BrowseButton = New System.Windows.Forms.Button()
-		Me.StopButton = New System.Windows.Forms.Button()
-		Me.ConnectButton = New System.Windows.Forms.Button()
-		Me.DeleteButton = New System.Windows.Forms.Button()
-		Me.EditButton = New System.Windows.Forms.Button()
-		Me.AddButton = New System.Windows.Forms.Button()
+		Me.SeedMenuItem = New System.Windows.Forms.MenuItem()
+		Me.HelpMenuItem = New System.Windows.Forms.MenuItem()
+		Me.ManualMenuItem = New System.Windows.Forms.MenuItem()
+		Me.ProbabilityTableMenuItem = New System.Windows.Forms.MenuItem()
+		Me.RegistrationMenuItem = New System.Windows.Forms.MenuItem()
+		Me.AboutMenuItem = New System.Windows.Forms.MenuItem()
+		Me.HallStartButton = New System.Windows.Forms.Button()
+		Me.HallBet100Button = New System.Windows.Forms.Button()
+		Me.HallBet500Button = New System.Windows.Forms.Button()
+		Me.HallBet1000Button = New System.Windows.Forms.Button()
+		Me.HallResetButton = New System.Windows.Forms.Button()
+		Me.NextMachineButton = New System.Windows.Forms.Button()
 		Me.HistoryGrid = New System.Windows.Forms.DataGrid()
 		Me.DetailGrid = New System.Windows.Forms.DataGrid()
 		Me.DetailLabel = New System.Windows.Forms.Label()
@@ -89,7 +89,7 @@ Partial Public Class MainForm
 		Me.NameLabel = New System.Windows.Forms.Label()
 		Me.PhoneLabel = New System.Windows.Forms.Label()
 		Me.AddressLabel = New System.Windows.Forms.Label()
-		Me.ShowButton = New System.Windows.Forms.Button()
+		Me.LoopButton = New System.Windows.Forms.Button()
 		Me.PhoneTextBox = New System.Windows.Forms.TextBox()
 		Me.AddressTextBox = New System.Windows.Forms.TextBox()
 		Me.ContactGroupBox = New System.Windows.Forms.GroupBox()
@@ -119,7 +119,7 @@ Partial Public Class MainForm
 		Me.TitleLabel = New System.Windows.Forms.Label()
 		Me.FaxLabel = New System.Windows.Forms.Label()
 		Me.MobileLabel = New System.Windows.Forms.Label()
-		Me.ScanButton = New System.Windows.Forms.Button()
+		Me.ScoreSheetButton = New System.Windows.Forms.Button()
 		Me.FilterGroupBox.SuspendLayout()
 		Me.DetailsGroupBox.SuspendLayout()
 		Me.SummaryGroupBox.SuspendLayout()
@@ -475,43 +475,43 @@ Partial Public Class MainForm
 		Me.StatusLabel.TabIndex = 9
 		Me.StatusLabel.Text = "@8000G"
 		'
-		'SaveButton
+		'NextGameButton
 		'
-		Me.SaveButton.Location = New System.Drawing.Point(376, 96)
-		Me.SaveButton.Name = "Button8"
-		Me.SaveButton.TabIndex = 41
-		Me.SaveButton.Text = "NextGame"
+		Me.NextGameButton.Location = New System.Drawing.Point(376, 96)
+		Me.NextGameButton.Name = "Button8"
+		Me.NextGameButton.TabIndex = 41
+		Me.NextGameButton.Text = "NextGame"
 		'
-		'CancelButton
+		'TrainerBet100Button
 		'
-		Me.CancelButton.Enabled = False
-		Me.CancelButton.Location = New System.Drawing.Point(376, 128)
-		Me.CancelButton.Name = "Button9"
-		Me.CancelButton.TabIndex = 42
-		Me.CancelButton.Text = "+100G"
+		Me.TrainerBet100Button.Enabled = False
+		Me.TrainerBet100Button.Location = New System.Drawing.Point(376, 128)
+		Me.TrainerBet100Button.Name = "Button9"
+		Me.TrainerBet100Button.TabIndex = 42
+		Me.TrainerBet100Button.Text = "+100G"
 		'
-		'ResetButton
+		'TrainerBet500Button
 		'
-		Me.ResetButton.Enabled = False
-		Me.ResetButton.Location = New System.Drawing.Point(376, 160)
-		Me.ResetButton.Name = "Button10"
-		Me.ResetButton.TabIndex = 43
-		Me.ResetButton.Text = "+500G"
+		Me.TrainerBet500Button.Enabled = False
+		Me.TrainerBet500Button.Location = New System.Drawing.Point(376, 160)
+		Me.TrainerBet500Button.Name = "Button10"
+		Me.TrainerBet500Button.TabIndex = 43
+		Me.TrainerBet500Button.Text = "+500G"
 		'
-		'RefreshButton
+		'TrainerBet1000Button
 		'
-		Me.RefreshButton.Enabled = False
-		Me.RefreshButton.Location = New System.Drawing.Point(376, 192)
-		Me.RefreshButton.Name = "Button11"
-		Me.RefreshButton.TabIndex = 44
-		Me.RefreshButton.Text = "+1000G"
+		Me.TrainerBet1000Button.Enabled = False
+		Me.TrainerBet1000Button.Location = New System.Drawing.Point(376, 192)
+		Me.TrainerBet1000Button.Name = "Button11"
+		Me.TrainerBet1000Button.TabIndex = 44
+		Me.TrainerBet1000Button.Text = "+1000G"
 		'
-		'CloseButton
+		'TrainerResetButton
 		'
-		Me.CloseButton.Location = New System.Drawing.Point(560, 200)
-		Me.CloseButton.Name = "Button12"
-		Me.CloseButton.TabIndex = 45
-		Me.CloseButton.Text = "履歴リセット"
+		Me.TrainerResetButton.Location = New System.Drawing.Point(560, 200)
+		Me.TrainerResetButton.Name = "Button12"
+		Me.TrainerResetButton.TabIndex = 45
+		Me.TrainerResetButton.Text = "履歴リセット"
 		'
 		'SearchTextBox
 		'
@@ -702,102 +702,102 @@ Partial Public Class MainForm
 		'
 		'MainMenuBar
 		'
-		Me.MainMenuBar.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.FileMenuItem, Me.HelpMenuItem, Me.EditMenuItem})
+		Me.MainMenuBar.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.FileMenuItem, Me.SettingsMenuItem, Me.HelpMenuItem})
 		'
 		'FileMenuItem
 		'
 		Me.FileMenuItem.Index = 0
-		Me.FileMenuItem.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.OpenMenuItem})
+		Me.FileMenuItem.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.ExitMenuItem})
 		Me.FileMenuItem.Text = "ファイル"
-		'
-		'OpenMenuItem
-		'
-		Me.OpenMenuItem.Index = 0
-		Me.OpenMenuItem.Text = "終了"
-		'
-		'HelpMenuItem
-		'
-		Me.HelpMenuItem.Index = 1
-		Me.HelpMenuItem.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.AboutMenuItem})
-		Me.HelpMenuItem.Text = "設定"
-		'
-		'AboutMenuItem
-		'
-		Me.AboutMenuItem.Index = 0
-		Me.AboutMenuItem.Text = "乱数シード設定"
-		'
-		'EditMenuItem
-		'
-		Me.EditMenuItem.Index = 2
-		Me.EditMenuItem.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.ExitMenuItem, Me.NewMenuItem, Me.SettingsMenuItem, Me.SaveMenuItem})
-		Me.EditMenuItem.Text = "ヘルプ"
 		'
 		'ExitMenuItem
 		'
 		Me.ExitMenuItem.Index = 0
-		Me.ExitMenuItem.Text = "解説"
-		'
-		'NewMenuItem
-		'
-		Me.NewMenuItem.Index = 1
-		Me.NewMenuItem.Text = "確率表"
+		Me.ExitMenuItem.Text = "終了"
 		'
 		'SettingsMenuItem
 		'
-		Me.SettingsMenuItem.Index = 2
-		Me.SettingsMenuItem.Text = "シェアウェア登録"
+		Me.SettingsMenuItem.Index = 1
+		Me.SettingsMenuItem.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.SeedMenuItem})
+		Me.SettingsMenuItem.Text = "設定"
 		'
-		'SaveMenuItem
+		'SeedMenuItem
 		'
-		Me.SaveMenuItem.Index = 3
-		Me.SaveMenuItem.Text = "バージョン情報"
+		Me.SeedMenuItem.Index = 0
+		Me.SeedMenuItem.Text = "乱数シード設定"
 		'
-		'BrowseButton
+		'HelpMenuItem
 		'
-		Me.BrowseButton.Location = New System.Drawing.Point(712, 64)
-		Me.BrowseButton.Name = "Button16"
-		Me.BrowseButton.TabIndex = 62
-		Me.BrowseButton.Text = "GameStart"
+		Me.HelpMenuItem.Index = 2
+		Me.HelpMenuItem.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.ManualMenuItem, Me.ProbabilityTableMenuItem, Me.RegistrationMenuItem, Me.AboutMenuItem})
+		Me.HelpMenuItem.Text = "ヘルプ"
 		'
-		'StopButton
+		'ManualMenuItem
 		'
-		Me.StopButton.Enabled = False
-		Me.StopButton.Location = New System.Drawing.Point(712, 96)
-		Me.StopButton.Name = "Button17"
-		Me.StopButton.TabIndex = 63
-		Me.StopButton.Text = "+100G"
+		Me.ManualMenuItem.Index = 0
+		Me.ManualMenuItem.Text = "解説"
 		'
-		'ConnectButton
+		'ProbabilityTableMenuItem
 		'
-		Me.ConnectButton.Enabled = False
-		Me.ConnectButton.Location = New System.Drawing.Point(712, 128)
-		Me.ConnectButton.Name = "Button18"
-		Me.ConnectButton.TabIndex = 64
-		Me.ConnectButton.Text = "+500G"
+		Me.ProbabilityTableMenuItem.Index = 1
+		Me.ProbabilityTableMenuItem.Text = "確率表"
 		'
-		'DeleteButton
+		'RegistrationMenuItem
 		'
-		Me.DeleteButton.Enabled = False
-		Me.DeleteButton.Location = New System.Drawing.Point(712, 160)
-		Me.DeleteButton.Name = "Button19"
-		Me.DeleteButton.TabIndex = 65
-		Me.DeleteButton.Text = "+1000G"
+		Me.RegistrationMenuItem.Index = 2
+		Me.RegistrationMenuItem.Text = "シェアウェア登録"
 		'
-		'EditButton
+		'AboutMenuItem
 		'
-		Me.EditButton.Location = New System.Drawing.Point(712, 200)
-		Me.EditButton.Name = "Button20"
-		Me.EditButton.TabIndex = 66
-		Me.EditButton.Text = "履歴リセット"
+		Me.AboutMenuItem.Index = 3
+		Me.AboutMenuItem.Text = "バージョン情報"
 		'
-		'AddButton
+		'HallStartButton
 		'
-		Me.AddButton.Enabled = False
-		Me.AddButton.Location = New System.Drawing.Point(824, 128)
-		Me.AddButton.Name = "Button22"
-		Me.AddButton.Size = New System.Drawing.Size(144, 23)
-		Me.AddButton.TabIndex = 67
-		Me.AddButton.Text = "次の台へ"
+		Me.HallStartButton.Location = New System.Drawing.Point(712, 64)
+		Me.HallStartButton.Name = "Button16"
+		Me.HallStartButton.TabIndex = 62
+		Me.HallStartButton.Text = "GameStart"
+		'
+		'HallBet100Button
+		'
+		Me.HallBet100Button.Enabled = False
+		Me.HallBet100Button.Location = New System.Drawing.Point(712, 96)
+		Me.HallBet100Button.Name = "Button17"
+		Me.HallBet100Button.TabIndex = 63
+		Me.HallBet100Button.Text = "+100G"
+		'
+		'HallBet500Button
+		'
+		Me.HallBet500Button.Enabled = False
+		Me.HallBet500Button.Location = New System.Drawing.Point(712, 128)
+		Me.HallBet500Button.Name = "Button18"
+		Me.HallBet500Button.TabIndex = 64
+		Me.HallBet500Button.Text = "+500G"
+		'
+		'HallBet1000Button
+		'
+		Me.HallBet1000Button.Enabled = False
+		Me.HallBet1000Button.Location = New System.Drawing.Point(712, 160)
+		Me.HallBet1000Button.Name = "Button19"
+		Me.HallBet1000Button.TabIndex = 65
+		Me.HallBet1000Button.Text = "+1000G"
+		'
+		'HallResetButton
+		'
+		Me.HallResetButton.Location = New System.Drawing.Point(712, 200)
+		Me.HallResetButton.Name = "Button20"
+		Me.HallResetButton.TabIndex = 66
+		Me.HallResetButton.Text = "履歴リセット"
+		'
+		'NextMachineButton
+		'
+		Me.NextMachineButton.Enabled = False
+		Me.NextMachineButton.Location = New System.Drawing.Point(824, 128)
+		Me.NextMachineButton.Name = "Button22"
+		Me.NextMachineButton.Size = New System.Drawing.Size(144, 23)
+		Me.NextMachineButton.TabIndex = 67
+		Me.NextMachineButton.Text = "次の台へ"
 		'
 		'HistoryGrid
 		'
@@ -879,13 +879,13 @@ Partial Public Class MainForm
 		Me.AddressLabel.TabIndex = 72
 		Me.AddressLabel.Text = "枚"
 		'
-		'ShowButton
+		'LoopButton
 		'
-		Me.ShowButton.Location = New System.Drawing.Point(824, 160)
-		Me.ShowButton.Name = "Button21"
-		Me.ShowButton.Size = New System.Drawing.Size(144, 23)
-		Me.ShowButton.TabIndex = 73
-		Me.ShowButton.Text = "1000回ループ"
+		Me.LoopButton.Location = New System.Drawing.Point(824, 160)
+		Me.LoopButton.Name = "Button21"
+		Me.LoopButton.Size = New System.Drawing.Size(144, 23)
+		Me.LoopButton.TabIndex = 73
+		Me.LoopButton.Text = "1000回ループ"
 		'
 		'PhoneTextBox
 		'
@@ -1166,33 +1166,33 @@ Partial Public Class MainForm
 		Me.MobileLabel.TabIndex = 80
 		Me.MobileLabel.Text = "立ち回りシミュレータ"
 		'
-		'ScanButton
+		'ScoreSheetButton
 		'
-		Me.ScanButton.Enabled = False
-		Me.ScanButton.Location = New System.Drawing.Point(824, 200)
-		Me.ScanButton.Name = "Button13"
-		Me.ScanButton.Size = New System.Drawing.Size(144, 23)
-		Me.ScanButton.TabIndex = 82
-		Me.ScanButton.Text = "成績表 (20回以上)"
+		Me.ScoreSheetButton.Enabled = False
+		Me.ScoreSheetButton.Location = New System.Drawing.Point(824, 200)
+		Me.ScoreSheetButton.Name = "Button13"
+		Me.ScoreSheetButton.Size = New System.Drawing.Size(144, 23)
+		Me.ScoreSheetButton.TabIndex = 82
+		Me.ScoreSheetButton.Text = "成績表 (20回以上)"
 		'
 		'MainForm
 		'
 		Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
 		Me.ClientSize = New System.Drawing.Size(1016, 729)
-		Me.Controls.Add(Me.ScanButton)
+		Me.Controls.Add(Me.ScoreSheetButton)
 		Me.Controls.Add(Me.TitleLabel)
 		Me.Controls.Add(Me.SummaryGroupBox)
 		Me.Controls.Add(Me.ContactGroupBox)
-		Me.Controls.Add(Me.ShowButton)
+		Me.Controls.Add(Me.LoopButton)
 		Me.Controls.Add(Me.NameLabel)
 		Me.Controls.Add(Me.NameTextBox)
 		Me.Controls.Add(Me.DetailGrid)
 		Me.Controls.Add(Me.HistoryGrid)
-		Me.Controls.Add(Me.EditButton)
-		Me.Controls.Add(Me.DeleteButton)
-		Me.Controls.Add(Me.ConnectButton)
-		Me.Controls.Add(Me.StopButton)
-		Me.Controls.Add(Me.BrowseButton)
+		Me.Controls.Add(Me.HallResetButton)
+		Me.Controls.Add(Me.HallBet1000Button)
+		Me.Controls.Add(Me.HallBet500Button)
+		Me.Controls.Add(Me.HallBet100Button)
+		Me.Controls.Add(Me.HallStartButton)
 		Me.Controls.Add(Me.EnableCheckBox)
 		Me.Controls.Add(Me.ResultsLabel)
 		Me.Controls.Add(Me.ResultsGrid)
@@ -1201,11 +1201,11 @@ Partial Public Class MainForm
 		Me.Controls.Add(Me.DetailsGroupBox)
 		Me.Controls.Add(Me.FilterGroupBox)
 		Me.Controls.Add(Me.SearchTextBox)
-		Me.Controls.Add(Me.CloseButton)
-		Me.Controls.Add(Me.RefreshButton)
-		Me.Controls.Add(Me.ResetButton)
-		Me.Controls.Add(Me.CancelButton)
-		Me.Controls.Add(Me.SaveButton)
+		Me.Controls.Add(Me.TrainerResetButton)
+		Me.Controls.Add(Me.TrainerBet1000Button)
+		Me.Controls.Add(Me.TrainerBet500Button)
+		Me.Controls.Add(Me.TrainerBet100Button)
+		Me.Controls.Add(Me.NextGameButton)
 		Me.Controls.Add(Me.TextBox25)
 		Me.Controls.Add(Me.TextBox11)
 		Me.Controls.Add(Me.ComboBox1)
@@ -1218,7 +1218,7 @@ Partial Public Class MainForm
 		Me.Controls.Add(Me.StatusLabel)
 		Me.Controls.Add(Me.FilterLabel)
 		Me.Controls.Add(Me.SummaryLabel)
-		Me.Controls.Add(Me.AddButton)
+		Me.Controls.Add(Me.NextMachineButton)
 		Me.Controls.Add(Me.DetailLabel)
 		Me.Controls.Add(Me.EmailTextBox)
 		Me.Controls.Add(Me.EmailLabel)

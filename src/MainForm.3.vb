@@ -31,7 +31,7 @@ Partial Public Class MainForm
     ''' Each bet handler plays one call of PlaySpins and charges a fixed cost: 1 coin at index 100,
     ''' 5 at 500 and 10 at 1000. The three handlers differ only in these two numbers.
     ''' </summary>
-    Private Sub OnSmallBetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles CancelButton.Click, StopButton.Click
+    Private Sub OnSmallBetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrainerBet100Button.Click, HallBet100Button.Click
         Try
             _selectedIndex = 100
             ' With LicenseCode 323, GameState is marked finished before the spins are played.
@@ -44,7 +44,7 @@ Partial Public Class MainForm
                 SearchTextBox.Text = _coinsLeft
             End If
             If _gameMode = "KA" Then
-                AddButton.Enabled = True
+                NextMachineButton.Enabled = True
                 ContactGroupBox.Visible = False
             End If
             If _isDirty = False Then
@@ -67,7 +67,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OnMediumBetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ResetButton.Click, ConnectButton.Click
+    Private Sub OnMediumBetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrainerBet500Button.Click, HallBet500Button.Click
         Try
             _selectedIndex = 500
             If LicenseCode = 323 Then
@@ -79,7 +79,7 @@ Partial Public Class MainForm
                 SearchTextBox.Text = _coinsLeft
             End If
             If _gameMode = "KA" Then
-                AddButton.Enabled = True
+                NextMachineButton.Enabled = True
                 ContactGroupBox.Visible = False
             End If
             If _isDirty = False Then
@@ -102,7 +102,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OnLargeBetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles RefreshButton.Click, DeleteButton.Click
+    Private Sub OnLargeBetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrainerBet1000Button.Click, HallBet1000Button.Click
         Try
             _selectedIndex = 1000
             If LicenseCode = 323 Then
@@ -114,7 +114,7 @@ Partial Public Class MainForm
                 SearchTextBox.Text = _coinsLeft
             End If
             If _gameMode = "KA" Then
-                AddButton.Enabled = True
+                NextMachineButton.Enabled = True
                 ContactGroupBox.Visible = False
             End If
             If _isDirty = False Then
@@ -186,7 +186,7 @@ Partial Public Class MainForm
             ExportButton.Enabled = False
             ImportButton.Enabled = False
             HelpButton.Enabled = False
-            SaveButton.Enabled = True
+            NextGameButton.Enabled = True
             _isDirty = True
             SearchTextBox.Text = _coinsLeft
             If AppSettings.IntValue1 > 0 Then
@@ -254,11 +254,11 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OnExitClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles OpenMenuItem.Click
+    Private Sub OnExitClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitMenuItem.Click
         Me.Close()
     End Sub
 
-    Private Sub OnOpenDetailsClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles NewMenuItem.Click
+    Private Sub OnOpenDetailsClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ProbabilityTableMenuItem.Click
         Try
             Dim detailsForm As New ProbabilityTableForm
             detailsForm.StartPosition = FormStartPosition.CenterScreen
@@ -349,7 +349,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub StartNewGame(ByVal sender As Object, ByVal e As System.EventArgs) Handles BrowseButton.Click
+    Private Sub StartNewGame(ByVal sender As Object, ByVal e As System.EventArgs) Handles HallStartButton.Click
         Try
             ' Rnd(-1) followed by Randomize with a fixed seed gives the same random sequence each
             ' run, so rounds can be repeated.
@@ -390,19 +390,19 @@ Partial Public Class MainForm
                 AppSettings.IntValue6 = 0
             End If
             If AppSettings.IntValue1 >= 20 Then
-                ScanButton.Enabled = True
+                ScoreSheetButton.Enabled = True
             Else
-                ScanButton.Enabled = False
+                ScoreSheetButton.Enabled = False
             End If
             ' AdvanceGame adds one to IntValue1, so the dice entry read here is indexed by the
             ' previous round number.
             AdvanceGame(CInt(GameState.Dice(AppSettings.IntValue1)))
-            BrowseButton.Enabled = False
-            StopButton.Enabled = True
-            ConnectButton.Enabled = True
-            DeleteButton.Enabled = True
-            AddButton.Enabled = True
-            ScanButton.Enabled = False
+            HallStartButton.Enabled = False
+            HallBet100Button.Enabled = True
+            HallBet500Button.Enabled = True
+            HallBet1000Button.Enabled = True
+            NextMachineButton.Enabled = True
+            ScoreSheetButton.Enabled = False
             ContactGroupBox.Visible = False
             LoadPlayerHistory()
             LoadRivalHistory()
@@ -416,7 +416,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OnShowStatusClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddButton.Click
+    Private Sub OnShowStatusClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles NextMachineButton.Click
         Try
             ContactGroupBox.Visible = True
             If LicenseCode = 323 Then
@@ -454,7 +454,7 @@ Partial Public Class MainForm
                 Database.ExecuteUpdate(str2)
             End If
             LoadPlayerHistory()
-            AddButton.Enabled = False
+            NextMachineButton.Enabled = False
             attempt = 0
             ' The rival plays at index 1000 for up to 11 calls, with attempt running 1 to 11. It
             ' stops early once GameState is marked finished.
@@ -506,7 +506,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OnRunSimulationClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ShowButton.Click
+    Private Sub OnRunSimulationClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles LoopButton.Click
         Dim roundNo As Integer
         Dim player As New SoundPlayer
         Try
@@ -613,7 +613,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OnClearHistoryClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles EditButton.Click
+    Private Sub OnClearHistoryClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles HallResetButton.Click
         Try
             If (MsgBox("履歴を消去しますか？", MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, "履歴削除") = MsgBoxResult.Yes) Then
                 Dim str As String
@@ -629,7 +629,7 @@ Partial Public Class MainForm
                 AppSettings.IntValue1 = 1
                 AppSettings.IntValue7 = 0
                 AppSettings.IntValue6 = 0
-                BrowseButton.Enabled = True
+                HallStartButton.Enabled = True
                 LoadPlayerHistory()
                 LoadRivalHistory()
             End If

@@ -43,7 +43,7 @@ Partial Public Class MainForm
         End Try
     End Function
 
-    Private Sub OpenEntryDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles SettingsMenuItem.Click
+    Private Sub OpenEntryDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles RegistrationMenuItem.Click
         Try
 
             Dim f = New RegistrationForm
@@ -55,7 +55,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OpenDetailDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles ScanButton.Click
+    Private Sub OpenDetailDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles ScoreSheetButton.Click
         Try
 
             Dim f = New DetailDialog
@@ -67,7 +67,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OpenAboutDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles SaveMenuItem.Click
+    Private Sub OpenAboutDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutMenuItem.Click
         Try
 
             Dim f = New AboutForm
@@ -79,7 +79,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OpenManual(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExitMenuItem.Click
+    Private Sub OpenManual(ByVal sender As Object, ByVal e As System.EventArgs) Handles ManualMenuItem.Click
         Try
 
             ' The manual path comes from swapping the executable's file name in its full path. The
@@ -93,7 +93,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OpenHelpDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles AboutMenuItem.Click
+    Private Sub OpenHelpDialog(ByVal sender As Object, ByVal e As System.EventArgs) Handles SeedMenuItem.Click
         Try
 
             Dim f = New HelpDialog

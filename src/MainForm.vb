@@ -47,16 +47,11 @@ Partial Public Class MainForm
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents Label13 As System.Windows.Forms.Label
     Friend WithEvents StatusLabel As System.Windows.Forms.Label
-    Friend WithEvents SaveButton As System.Windows.Forms.Button
-    ''' <summary>
-    ''' Shadows hides Form.CancelButton, so Me.CancelButton in this class means this Button field,
-    ''' not the form's cancel-button property. Assigning it here does not make Escape click this
-    ''' button; that needs MyBase.CancelButton.
-    ''' </summary>
-    Friend Shadows WithEvents CancelButton As System.Windows.Forms.Button
-    Friend WithEvents ResetButton As System.Windows.Forms.Button
-    Friend WithEvents RefreshButton As System.Windows.Forms.Button
-    Friend WithEvents CloseButton As System.Windows.Forms.Button
+    Friend WithEvents NextGameButton As System.Windows.Forms.Button
+    Friend WithEvents TrainerBet100Button As System.Windows.Forms.Button
+    Friend WithEvents TrainerBet500Button As System.Windows.Forms.Button
+    Friend WithEvents TrainerBet1000Button As System.Windows.Forms.Button
+    Friend WithEvents TrainerResetButton As System.Windows.Forms.Button
     Friend WithEvents SearchTextBox As System.Windows.Forms.TextBox
     Friend WithEvents FilterGroupBox As System.Windows.Forms.GroupBox
     Friend WithEvents FilterLabel As System.Windows.Forms.Label
@@ -89,17 +84,17 @@ Partial Public Class MainForm
     ''' </summary>
     Friend WithEvents MainMenuBar As System.Windows.Forms.MainMenu
     Friend WithEvents FileMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents OpenMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents EditMenuItem As System.Windows.Forms.MenuItem
     Friend WithEvents ExitMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents NewMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents SaveMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents BrowseButton As System.Windows.Forms.Button
-    Friend WithEvents StopButton As System.Windows.Forms.Button
-    Friend WithEvents ConnectButton As System.Windows.Forms.Button
-    Friend WithEvents DeleteButton As System.Windows.Forms.Button
-    Friend WithEvents EditButton As System.Windows.Forms.Button
-    Friend WithEvents AddButton As System.Windows.Forms.Button
+    Friend WithEvents HelpMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents ManualMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents ProbabilityTableMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents AboutMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents HallStartButton As System.Windows.Forms.Button
+    Friend WithEvents HallBet100Button As System.Windows.Forms.Button
+    Friend WithEvents HallBet500Button As System.Windows.Forms.Button
+    Friend WithEvents HallBet1000Button As System.Windows.Forms.Button
+    Friend WithEvents HallResetButton As System.Windows.Forms.Button
+    Friend WithEvents NextMachineButton As System.Windows.Forms.Button
     Friend WithEvents HistoryGrid As System.Windows.Forms.DataGrid
     Friend WithEvents DetailGrid As System.Windows.Forms.DataGrid
     Friend WithEvents DetailLabel As System.Windows.Forms.Label
@@ -109,7 +104,7 @@ Partial Public Class MainForm
     Friend WithEvents NameLabel As System.Windows.Forms.Label
     Friend WithEvents PhoneLabel As System.Windows.Forms.Label
     Friend WithEvents AddressLabel As System.Windows.Forms.Label
-    Friend WithEvents ShowButton As System.Windows.Forms.Button
+    Friend WithEvents LoopButton As System.Windows.Forms.Button
     Friend WithEvents PhoneTextBox As System.Windows.Forms.TextBox
     Friend WithEvents AddressTextBox As System.Windows.Forms.TextBox
     Friend WithEvents ContactGroupBox As System.Windows.Forms.GroupBox
@@ -139,10 +134,10 @@ Partial Public Class MainForm
     Friend WithEvents TitleLabel As System.Windows.Forms.Label
     Friend WithEvents FaxLabel As System.Windows.Forms.Label
     Friend WithEvents MobileLabel As System.Windows.Forms.Label
+    Friend WithEvents RegistrationMenuItem As System.Windows.Forms.MenuItem
     Friend WithEvents SettingsMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents HelpMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents AboutMenuItem As System.Windows.Forms.MenuItem
-    Friend WithEvents ScanButton As System.Windows.Forms.Button
+    Friend WithEvents SeedMenuItem As System.Windows.Forms.MenuItem
+    Friend WithEvents ScoreSheetButton As System.Windows.Forms.Button
 #End Region
 
     Public Sub New()

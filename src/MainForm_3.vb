@@ -55,7 +55,7 @@ Partial Public Class MainForm
             Call LoadGameGrid()
             Call LoadPlayerHistory()
             Call LoadRivalHistory()
-            Me.ShowButton.Visible = AppSettings.ShowErrorDetails
+            Me.LoopButton.Visible = AppSettings.ShowErrorDetails
             Me.Location = New Point(0, 0)
             Me.Refresh()
         Catch ex As Exception
@@ -106,16 +106,16 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub HandleStartGame(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
+    Private Sub HandleStartGame(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NextGameButton.Click
         Try
 
             _gameMode = "TR"
             _isDirty = False
             AppSettings.[Shared].IsSeeded = False
-            Me.SaveButton.Enabled = False
-            Me.CancelButton.Enabled = True
-            Me.ResetButton.Enabled = True
-            Me.RefreshButton.Enabled = True
+            Me.NextGameButton.Enabled = False
+            Me.TrainerBet100Button.Enabled = True
+            Me.TrainerBet500Button.Enabled = True
+            Me.TrainerBet1000Button.Enabled = True
             Me.ContactGroupBox.Visible = False
             Dim sql As String
             sql = "SELECT MAX(PNO) FROM GAME "
@@ -168,7 +168,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub HandleClearHistory(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseButton.Click
+    Private Sub HandleClearHistory(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrainerResetButton.Click
         Dim ex As Exception
         Try
             Dim answer As MsgBoxResult
@@ -416,9 +416,9 @@ Partial Public Class MainForm
                     Me.NameTextBox.Text = AppSettings.IntValue7
                     Me.EmailTextBox.Text = AppSettings.IntValue6
                     If AppSettings.IntValue1 >= 20 Then
-                        Me.ScanButton.Enabled = True
+                        Me.ScoreSheetButton.Enabled = True
                     Else
-                        Me.ScanButton.Enabled = False
+                        Me.ScoreSheetButton.Enabled = False
                     End If
                 End If
                 ' And binds tighter than Or, so this reads as games 1 to 10000, on a multiple of

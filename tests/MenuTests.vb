@@ -13,7 +13,7 @@ Public Class MenuTests
                                                   dialog.SetButton.PerformClick()
                                               End Sub
                                  Dim play = Function() As String
-                                                form.AboutMenuItem.PerformClick()
+                                                form.SeedMenuItem.PerformClick()
                                                 AppSettings.[Shared].Mode = "N"
                                                 form.TextBox1.Text = "2000"
                                                 form.Button1.PerformClick()
@@ -28,7 +28,7 @@ Public Class MenuTests
                                  seed = "998"
                                  Assert.Equal(first, play())
                                  seed = "abc"
-                                 form.AboutMenuItem.PerformClick()
+                                 form.SeedMenuItem.PerformClick()
                                  Assert.Equal(998.0, AppSettings.UpperBound)
                                  AppSettings.FlagFour = False
                              End Sub)
@@ -39,7 +39,7 @@ Public Class MenuTests
     Public Sub ProbabilityTableShowsTheShippedOdds()
         Dim session = Ui.Run(Sub(u)
                                  Dim form = u.Start()
-                                 form.NewMenuItem.PerformClick()
+                                 form.ProbabilityTableMenuItem.PerformClick()
                                  Dim table = Application.OpenForms.OfType(Of ProbabilityTableForm).Single()
                                  Assert.Contains("確率表", table.ProbabilityTextBox.Text)
                                  Assert.Contains("1024.0", table.ProbabilityTextBox.Text)
@@ -63,7 +63,7 @@ Public Class MenuTests
                                                   refusal = entry.StatusLabel.Text
                                                   entry.CloseButton.PerformClick()
                                               End Sub
-                                 form.SettingsMenuItem.PerformClick()
+                                 form.RegistrationMenuItem.PerformClick()
                                  Assert.Equal(323, form.LicenseCode)
                                  Assert.Equal(0, CInt(form.Database.QueryScalar("SELECT COUNT(*) FROM PARAMS")))
                              End Sub)
@@ -85,7 +85,7 @@ Public Class MenuTests
                                                   state = about.RegistrationLabel.Text
                                                   f.Close()
                                               End Sub
-                                 form.SaveMenuItem.PerformClick()
+                                 form.AboutMenuItem.PerformClick()
                              End Sub)
         Assert.Empty(session.Boxes)
         Assert.StartsWith("設定推測トレーナ", title)
@@ -96,7 +96,7 @@ Public Class MenuTests
     Public Sub ExitClosesTheProgram()
         Dim session = Ui.Run(Sub(u)
                                  Dim form = u.Start()
-                                 form.OpenMenuItem.PerformClick()
+                                 form.ExitMenuItem.PerformClick()
                                  Ui.PumpUntil(Function() form.IsDisposed)
                              End Sub)
         Assert.Empty(session.Boxes)
