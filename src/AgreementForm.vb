@@ -25,14 +25,14 @@ Public Class AgreementForm
     End Sub
 
     Private Sub AcceptButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AcceptButton.Click
-        ' Only these two buttons set FlagTwo; closing the window any other way leaves it
+        ' Only these two buttons set Agreed; closing the window any other way leaves it
         ' unchanged.
-        AppSettings.FlagTwo = True
+        AppSettings.Agreed = True
         Me.Close()
     End Sub
 
     Private Sub DeclineButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeclineButton.Click
-        AppSettings.FlagTwo = False
+        AppSettings.Agreed = False
         Me.Close()
     End Sub
 End Class

@@ -1,25 +1,25 @@
 Module AppSettings
 
     Public ShowErrorDetails As Boolean = False
-    Public FlagOne As Boolean = False
-    Public FlagTwo As Boolean = False
-    Public FlagThree As Boolean = False
-    Public FlagFour As Boolean = False
-    Public UpperBound As Double = 999
-    Public LowerBound As Double = 0
+    Public WriteToLogger As Boolean = False
+    Public Agreed As Boolean = False
+    Public KeepReelLog As Boolean = False
+    Public KeepHallSeed As Boolean = False
+    Public SeedBase As Double = 999
+    Public TrialNumber As Double = 0
     Public [Shared] As New EvaDataBuilder
 
-    Public IntValue1 As Integer
-    Public IntValue2 As Integer
-    Public IntValue3 As Integer
-    Public IntValue4 As Integer
-    Public IntValue5 As Integer
-    Public IntValue6 As Integer
-    Public IntValue7 As Integer
-    Public IntValue8 As Integer
-    Public IntValue9 As Integer
-    Public IntValue10 As Integer
-    Public IntValue11 As Integer
+    Public RoundNumber As Integer
+    Public GameNumber As Integer
+    Public BonusGameNumber As Integer
+    Public ChanceMissCount As Integer
+    Public Balance As Integer
+    Public RivalTotal As Integer
+    Public PlayerTotal As Integer
+    Public GameLimit As Integer
+    Public LastBonusGame As Integer
+    Public OddBellBaseline As Integer
+    Public EvenBellBaseline As Integer
     Public Const LimitValue As Integer = 20
     Public Const ThresholdValue As Integer = 8000
 

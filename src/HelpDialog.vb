@@ -9,17 +9,17 @@ Public Class HelpDialog
     End Sub
 
     Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        SeedTextBox.Text = AppSettings.UpperBound
-        FixDiceCheckBox.Checked = AppSettings.FlagFour
+        SeedTextBox.Text = AppSettings.SeedBase
+        FixDiceCheckBox.Checked = AppSettings.KeepHallSeed
     End Sub
 
     Private Sub SetButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetButton.Click
-        ' PlaySpins seeds each round from UpperBound plus the round number. A seed that is not a
+        ' PlaySpins seeds each round from SeedBase plus the round number. A seed that is not a
         ' number leaves it as it was.
         If IsNumeric(SeedTextBox.Text) Then
-            AppSettings.UpperBound = CDbl(SeedTextBox.Text)
+            AppSettings.SeedBase = CDbl(SeedTextBox.Text)
         End If
-        AppSettings.FlagFour = FixDiceCheckBox.Checked
+        AppSettings.KeepHallSeed = FixDiceCheckBox.Checked
         Me.Close()
     End Sub
 

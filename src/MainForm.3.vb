@@ -139,9 +139,9 @@ Partial Public Class MainForm
 
     Private Sub OnPredictionClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ApplyButton.Click, ClearButton.Click, PrintButton.Click, ExportButton.Click, ImportButton.Click, HelpButton.Click
         Try
-            ' AdvanceGame resets IntValue2 to 1, so a value of 1 means no spin has been played
+            ' AdvanceGame resets GameNumber to 1, so a value of 1 means no spin has been played
             ' this round and a guess is ignored.
-            If AppSettings.IntValue2 = 1 Then
+            If AppSettings.GameNumber = 1 Then
                 Exit Sub
             End If
             ContactGroupBox.Visible = True
@@ -174,9 +174,9 @@ Partial Public Class MainForm
             Else
                 _coinsLeft = 0
             End If
-            ' The & operator binds looser than arithmetic, so IntValue2 - 1 is worked out as a
+            ' The & operator binds looser than arithmetic, so GameNumber - 1 is worked out as a
             ' number first. For example, a counter of 501 is stored as 500.
-            str = "INSERT INTO GAME VALUES (" & AppSettings.IntValue1 & "," & AppSettings.IntValue2 - 1 & "," & guess & "," & AppSettings.[Shared].Confidence & "," & _coinsLeft & "," & _savedTotal & ")"
+            str = "INSERT INTO GAME VALUES (" & AppSettings.RoundNumber & "," & AppSettings.GameNumber - 1 & "," & guess & "," & AppSettings.[Shared].Confidence & "," & _coinsLeft & "," & _savedTotal & ")"
             Database.ExecuteUpdate(str)
             ' The six guess buttons stay disabled after a guess. The bet handlers turn them back
             ' on only while _isDirty is False.
@@ -189,10 +189,10 @@ Partial Public Class MainForm
             NextGameButton.Enabled = True
             _isDirty = True
             SearchTextBox.Text = _coinsLeft
-            If AppSettings.IntValue1 > 0 Then
-                ' Average banked per round, e.g. _savedTotal 1200 over IntValue1 8 shows "150.0".
+            If AppSettings.RoundNumber > 0 Then
+                ' Average banked per round, e.g. _savedTotal 1200 over RoundNumber 8 shows "150.0".
                 ' The zero branch avoids dividing by zero rounds.
-                SummaryTextBox.Text = Format(_savedTotal / AppSettings.IntValue1, "0.0")
+                SummaryTextBox.Text = Format(_savedTotal / AppSettings.RoundNumber, "0.0")
             Else
                 SummaryTextBox.Text = "0.0"
             End If
@@ -238,8 +238,8 @@ Partial Public Class MainForm
             If _isLoaded = True Then
                 Exit Sub
             End If
-            ' Repainting is skipped when IntValue8 is above 10000 and IntValue2 differs from it.
-            If (AppSettings.IntValue8 > 10000) And (AppSettings.IntValue2 <> AppSettings.IntValue8) Then
+            ' Repainting is skipped when GameLimit is above 10000 and GameNumber differs from it.
+            If (AppSettings.GameLimit > 10000) And (AppSettings.GameNumber <> AppSettings.GameLimit) Then
                 Exit Sub
             End If
             ' Drawing through CreateGraphics is not kept by the form, so the divider lines and
@@ -320,7 +320,7 @@ Partial Public Class MainForm
             ' The x axis is 600 pixels for 10000 games, so 0.06 pixels per game. For example, 5000
             ' games give 300 points and end under the "5000" label. More than 10000 games are
             ' capped at the chart width.
-            pointCount = CInt(AppSettings.IntValue2 * 0.06)
+            pointCount = CInt(AppSettings.GameNumber * 0.06)
             If pointCount > chartWidth Then
                 pointCount = chartWidth
             End If
@@ -357,19 +357,19 @@ Partial Public Class MainForm
                 Rnd(-1)
                 Randomize(1)
             End If
-            ' When FlagFour is False, the generator is reseeded from the timer before the dice are
+            ' When KeepHallSeed is False, the generator is reseeded from the timer before the dice are
             ' rolled.
-            If AppSettings.FlagFour = False Then
+            If AppSettings.KeepHallSeed = False Then
                 Rnd(-1)
                 Randomize()
                 GameState.RollDice(20000)
             Else
                 GameState.RollDice(20000)
             End If
-            AppSettings.IntValue8 = 7000
-            AppSettings.IntValue1 = 0
-            AppSettings.IntValue7 = 0
-            AppSettings.IntValue6 = 0
+            AppSettings.GameLimit = 7000
+            AppSettings.RoundNumber = 0
+            AppSettings.PlayerTotal = 0
+            AppSettings.RivalTotal = 0
             _gameMode = "KA"
             AppSettings.[Shared].IsSeeded = True
             Dim count As Integer
@@ -379,24 +379,24 @@ Partial Public Class MainForm
             ' become the starting round and totals.
             If count > 0 Then
                 str = "SELECT MAX(PNO) FROM KAT"
-                AppSettings.IntValue1 = CInt(Database.QueryScalar(str))
-                str = "SELECT TCOIN FROM KAT WHERE PLAYER='P' AND PNO=" & AppSettings.IntValue1
-                AppSettings.IntValue7 = CInt(Database.QueryScalar(str))
-                str = "SELECT TCOIN FROM KAT WHERE PLAYER='K' AND PNO=" & AppSettings.IntValue1
-                AppSettings.IntValue6 = CInt(Database.QueryScalar(str))
+                AppSettings.RoundNumber = CInt(Database.QueryScalar(str))
+                str = "SELECT TCOIN FROM KAT WHERE PLAYER='P' AND PNO=" & AppSettings.RoundNumber
+                AppSettings.PlayerTotal = CInt(Database.QueryScalar(str))
+                str = "SELECT TCOIN FROM KAT WHERE PLAYER='K' AND PNO=" & AppSettings.RoundNumber
+                AppSettings.RivalTotal = CInt(Database.QueryScalar(str))
             Else
-                AppSettings.IntValue1 = 0
-                AppSettings.IntValue7 = 0
-                AppSettings.IntValue6 = 0
+                AppSettings.RoundNumber = 0
+                AppSettings.PlayerTotal = 0
+                AppSettings.RivalTotal = 0
             End If
-            If AppSettings.IntValue1 >= 20 Then
+            If AppSettings.RoundNumber >= 20 Then
                 ScoreSheetButton.Enabled = True
             Else
                 ScoreSheetButton.Enabled = False
             End If
-            ' AdvanceGame adds one to IntValue1, so the dice entry read here is indexed by the
+            ' AdvanceGame adds one to RoundNumber, so the dice entry read here is indexed by the
             ' previous round number.
-            AdvanceGame(CInt(GameState.Dice(AppSettings.IntValue1)))
+            AdvanceGame(CInt(GameState.Dice(AppSettings.RoundNumber)))
             HallStartButton.Enabled = False
             HallBet100Button.Enabled = True
             HallBet500Button.Enabled = True
@@ -423,7 +423,7 @@ Partial Public Class MainForm
                 GameState.Finished = True
             End If
             PlayRivalRound()
-            EmailTextBox.Text = AppSettings.IntValue6
+            EmailTextBox.Text = AppSettings.RivalTotal
         Catch ex As System.Exception
             ShowError(ex)
         End Try
@@ -435,20 +435,20 @@ Partial Public Class MainForm
         Dim str2 As String
         Try
             GameState.Title = "K"
-            ' The reason text written to KAT depends on whether IntValue2 reached 8000.
-            If AppSettings.IntValue2 >= 8000 Then
+            ' The reason text written to KAT depends on whether GameNumber reached 8000.
+            If AppSettings.GameNumber >= 8000 Then
                 str = "完走"
             Else
                 str = "台移動"
             End If
             ' This round's coins are added to the running total before the insert, so TCOIN
             ' already includes them.
-            AppSettings.IntValue7 = AppSettings.IntValue7 + AppSettings.IntValue5
+            AppSettings.PlayerTotal = AppSettings.PlayerTotal + AppSettings.Balance
             str2 = "INSERT INTO KAT (PLAYER,PNO,GNO,COIN,TCOIN,CONF,REASON,PARAM,C1) VALUES "
-            str2 = str2 & "('P'," & AppSettings.IntValue1 & "," & AppSettings.IntValue2 - 1 & "," & AppSettings.IntValue5 & "," & AppSettings.IntValue7 & "," & AppSettings.[Shared].Confidence & ",'" & str & "',0,'0')"
-            ' When FlagOne is True, rows go to Logger instead of Database. The simulation sets
+            str2 = str2 & "('P'," & AppSettings.RoundNumber & "," & AppSettings.GameNumber - 1 & "," & AppSettings.Balance & "," & AppSettings.PlayerTotal & "," & AppSettings.[Shared].Confidence & ",'" & str & "',0,'0')"
+            ' When WriteToLogger is True, rows go to Logger instead of Database. The simulation sets
             ' this flag.
-            If AppSettings.FlagOne = True Then
+            If AppSettings.WriteToLogger = True Then
                 Logger.ExecuteCommand(str2)
             Else
                 Database.ExecuteUpdate(str2)
@@ -474,9 +474,9 @@ Partial Public Class MainForm
                 LoadRivalHistory()
                 Me.Refresh()
             End If
-            ' Round n plays dice entry n - 1, so the next round takes entry IntValue1, as
+            ' Round n plays dice entry n - 1, so the next round takes entry RoundNumber, as
             ' StartNewGame's first round takes entry 0.
-            AdvanceGame(CInt(GameState.Dice(AppSettings.IntValue1)))
+            AdvanceGame(CInt(GameState.Dice(AppSettings.RoundNumber)))
         Catch ex As System.Exception
             ShowError(ex)
         End Try
@@ -485,20 +485,20 @@ Partial Public Class MainForm
     Private Sub AdvanceGame(ByVal setting As Integer)
         Try
             ' Confidence is set before ResetCounters is called, so it works on the new round's setting.
-            AppSettings.IntValue1 = AppSettings.IntValue1 + 1
+            AppSettings.RoundNumber = AppSettings.RoundNumber + 1
             AppSettings.[Shared].Confidence = CStr(setting)
             AppSettings.[Shared].ResetCounters()
-            ' IntValue2 must be 1 here, because the guess handler uses that value to refuse
+            ' GameNumber must be 1 here, because the guess handler uses that value to refuse
             ' guesses before any spin.
-            AppSettings.IntValue2 = 1
-            AppSettings.IntValue5 = 0
-            AppSettings.IntValue9 = 0
-            AppSettings.IntValue3 = 0
-            AppSettings.IntValue4 = 0
+            AppSettings.GameNumber = 1
+            AppSettings.Balance = 0
+            AppSettings.LastBonusGame = 0
+            AppSettings.BonusGameNumber = 0
+            AppSettings.ChanceMissCount = 0
             _itemCount = 0
             _chanceSpinCount = 0
-            AppSettings.IntValue10 = 0
-            AppSettings.IntValue11 = 0
+            AppSettings.OddBellBaseline = 0
+            AppSettings.EvenBellBaseline = 0
             GameState.Title = "P"
             GameState.Finished = False
         Catch ex As System.Exception
@@ -510,34 +510,34 @@ Partial Public Class MainForm
         Dim roundNo As Integer
         Dim player As New SoundPlayer
         Try
-            ' TRUNCATE goes through Logger because FlagOne routes every KAT write there for the
+            ' TRUNCATE goes through Logger because WriteToLogger routes every KAT write there for the
             ' whole run.
             Logger.ExecuteCommand("TRUNCATE TABLE KAT")
             CurrentSetting = "0"
-            AppSettings.FlagOne = True
+            AppSettings.WriteToLogger = True
             Dim trial As Double = 1
             Do
                 Rnd(-1)
                 ' The fixed seed 7 makes each simulation trial repeat the same random sequence.
                 Randomize(7)
-                AppSettings.LowerBound = trial
-                AppSettings.IntValue1 = 1
-                AppSettings.IntValue5 = 0
-                AppSettings.IntValue9 = 0
-                AppSettings.IntValue3 = 0
-                AppSettings.IntValue4 = 0
+                AppSettings.TrialNumber = trial
+                AppSettings.RoundNumber = 1
+                AppSettings.Balance = 0
+                AppSettings.LastBonusGame = 0
+                AppSettings.BonusGameNumber = 0
+                AppSettings.ChanceMissCount = 0
                 _itemCount = 0
-                AppSettings.IntValue7 = 0
-                AppSettings.IntValue6 = 0
+                AppSettings.PlayerTotal = 0
+                AppSettings.RivalTotal = 0
                 ' _isLoaded = True makes the grid loaders and chart drawing return at once during
                 ' the 20000 rounds. Nothing in this method sets it back.
                 _isLoaded = True
                 roundNo = 1
                 Do
                     ' Each simulated round is one small bet followed by a full rival round.
-                    AppSettings.IntValue2 = 1
-                    AppSettings.IntValue10 = 0
-                    AppSettings.IntValue11 = 0
+                    AppSettings.GameNumber = 1
+                    AppSettings.OddBellBaseline = 0
+                    AppSettings.EvenBellBaseline = 0
                     _selectedIndex = 100
                     PlaySpins(1, _selectedIndex)
                     PlayRivalRound()
@@ -548,7 +548,7 @@ Partial Public Class MainForm
             Loop While trial <= 1
             player.PlayRepeated(SoundPlayer.SoundKind.Notify, 1)
             player.PlayRepeated(SoundPlayer.SoundKind.Ding, 5)
-            AppSettings.FlagOne = False
+            AppSettings.WriteToLogger = False
         Catch ex As System.Exception
             ShowError(ex)
         End Try
@@ -618,17 +618,17 @@ Partial Public Class MainForm
             If (MsgBox("履歴を消去しますか？", MsgBoxStyle.Exclamation Or MsgBoxStyle.YesNo, "履歴削除") = MsgBoxResult.Yes) Then
                 Dim str As String
                 str = "DELETE FROM KAT"
-                ' The delete follows the same FlagOne routing as the inserts, so it clears the
+                ' The delete follows the same WriteToLogger routing as the inserts, so it clears the
                 ' table that is actually being written to.
-                If AppSettings.FlagOne Then
+                If AppSettings.WriteToLogger Then
                     Logger.ExecuteCommand(str)
                 Else
                     Database.ExecuteUpdate(str)
                 End If
                 ' Round numbering restarts at 1 and both running totals go to zero.
-                AppSettings.IntValue1 = 1
-                AppSettings.IntValue7 = 0
-                AppSettings.IntValue6 = 0
+                AppSettings.RoundNumber = 1
+                AppSettings.PlayerTotal = 0
+                AppSettings.RivalTotal = 0
                 HallStartButton.Enabled = True
                 LoadPlayerHistory()
                 LoadRivalHistory()

@@ -24,7 +24,7 @@ Partial Public Class MainForm
         Try
             dialog.StartPosition = FormStartPosition.CenterScreen
             dialog.ShowDialog(Me)
-            If AppSettings.FlagTwo = False Then
+            If AppSettings.Agreed = False Then
                 ' Posted, as Mono fails on closing a form with a menu inside its Load.
                 Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
             End If
@@ -36,7 +36,7 @@ Partial Public Class MainForm
             End If
             AppSettings.[Shared].ParseSpecFile(".\data\eva.dat")
             Call Randomize()
-            AppSettings.UpperBound = CInt(Rnd() * 10000)
+            AppSettings.SeedBase = CInt(Rnd() * 10000)
             ' Listed high to low, so the first entry, level 6, is selected by default.
             _levelChoices.Add("6")
             _levelChoices.Add("5")
@@ -51,7 +51,7 @@ Partial Public Class MainForm
             ConfigP2Rows = Database.QueryRows(sql)
             Me.TextBox1.Text = 8000
             _defaultColor = Me.Button1.BackColor
-            AppSettings.IntValue1 = 0
+            AppSettings.RoundNumber = 0
             Call LoadGameGrid()
             Call LoadPlayerHistory()
             Call LoadRivalHistory()
@@ -90,14 +90,14 @@ Partial Public Class MainForm
 
             _gameMode = "SIM"
             pcnt = CInt(Me.ComboBox1.SelectedValue)
-            AppSettings.IntValue8 = CInt(Me.TextBox1.Text)
+            AppSettings.GameLimit = CInt(Me.TextBox1.Text)
             ' One power of ten below the entered count's length, e.g. "8000" gives 1000. Used by
             ' RefreshDisplay to set how often it updates.
             _selectedIndex = CInt(10 ^ (Me.TextBox1.Text.Length - 1))
-            AppSettings.FlagThree = Me.EnableCheckBox.Checked
+            AppSettings.KeepReelLog = Me.EnableCheckBox.Checked
             Call AdvanceGame(pcnt)
-            Call PlaySpins(1, AppSettings.IntValue8)
-            If AppSettings.FlagThree Then
+            Call PlaySpins(1, AppSettings.GameLimit)
+            If AppSettings.KeepReelLog Then
                 Call SaveLogAndOpen()
             End If
             Call Beep()
@@ -120,10 +120,10 @@ Partial Public Class MainForm
             Dim sql As String
             sql = "SELECT MAX(PNO) FROM GAME "
             ' The trial continues from the highest saved PNO and its TOTAL.
-            AppSettings.IntValue1 = Database.QueryScalar(sql)
-            sql = "SELECT TOTAL FROM GAME WHERE PNO=" & AppSettings.IntValue1
+            AppSettings.RoundNumber = Database.QueryScalar(sql)
+            sql = "SELECT TOTAL FROM GAME WHERE PNO=" & AppSettings.RoundNumber
             _savedTotal = Database.QueryScalar(sql)
-            AppSettings.IntValue8 = 8000
+            AppSettings.GameLimit = 8000
             _coinsLeft = 100
             Me.SearchTextBox.Text = _coinsLeft
             ' Rnd() * 30 rounded by CInt gives 0 to 30, and 0 and 30 have only half the width of
@@ -174,8 +174,8 @@ Partial Public Class MainForm
             Dim answer As MsgBoxResult
             answer = MsgBox("ゲームの履歴を消去しますか？", MsgBoxStyle.YesNo Or MsgBoxStyle.Exclamation, "履歴削除")
             If answer = MsgBoxResult.Yes Then
-                AppSettings.IntValue1 = 0
-                AppSettings.IntValue5 = 0
+                AppSettings.RoundNumber = 0
+                AppSettings.Balance = 0
                 _savedTotal = 0
                 Dim sql As String
                 ' Rows with PNO 0 or below are kept.
@@ -212,34 +212,34 @@ Partial Public Class MainForm
         Dim role As String
         Dim payout As Integer
         Try
-            If AppSettings.IntValue2 = 1 Then
+            If AppSettings.GameNumber = 1 Then
                 Call Rnd(-1)
                 ' Only at game 1: calling Rnd(-1) before Randomize with a number gives a
-                ' repeatable sequence. The seed is UpperBound + IntValue1, so the same game number
+                ' repeatable sequence. The seed is SeedBase + RoundNumber, so the same game number
                 ' replays the same spins within this session.
-                Call Randomize(AppSettings.UpperBound + AppSettings.IntValue1)
+                Call Randomize(AppSettings.SeedBase + AppSettings.RoundNumber)
                 If _gameMode = "KA" Then
                     AppSettings.[Shared].FillRandomValues()
                 End If
             End If
             ' E.g. starting at game 1 with 8000 games gives lastGame 8000. KA is capped there.
-            lastGame = AppSettings.IntValue2 + gameCount - 1
+            lastGame = AppSettings.GameNumber + gameCount - 1
             If _gameMode = "KA" And lastGame > 8000 Then
                 lastGame = 8000
             End If
             ' The log is rebuilt on each run, so the file only holds the latest run.
             _logBuffer.Remove(0, _logBuffer.Length)
-            If AppSettings.FlagThree Then
+            If AppSettings.KeepReelLog Then
                 _logBuffer.Append("---- START ----" & vbCrLf)
             End If
-            ' The loop variable is the shared counter IntValue2 itself. After the loop it holds
+            ' The loop variable is the shared counter GameNumber itself. After the loop it holds
             ' lastGame + 1, or the current game after an early exit, and the next call and
             ' RefreshDisplay read it from there.
-            For AppSettings.IntValue2 = AppSettings.IntValue2 To lastGame
-                ' Trial modes stop at game IntValue8 + 1. Exit Sub also skips the closing log
+            For AppSettings.GameNumber = AppSettings.GameNumber To lastGame
+                ' Trial modes stop at game GameLimit + 1. Exit Sub also skips the closing log
                 ' line.
-                If (_gameMode = "TR" Or _gameMode = "KA") And AppSettings.IntValue2 = AppSettings.IntValue8 + 1 Then
-                    MsgBox(CStr(AppSettings.IntValue8) & "Gまでです。", MsgBoxStyle.Information, "GameEnd")
+                If (_gameMode = "TR" Or _gameMode = "KA") And AppSettings.GameNumber = AppSettings.GameLimit + 1 Then
+                    MsgBox(CStr(AppSettings.GameLimit) & "Gまでです。", MsgBoxStyle.Information, "GameEnd")
                     Exit Sub
                 End If
                 If AppSettings.[Shared].CurrentMode = "RC" Then
@@ -248,33 +248,33 @@ Partial Public Class MainForm
                     ' _chanceSpinCount is reset to 0 at every bonus. The 51st spin counted while
                     ' CurrentMode is "RC" sets Mode to "N".
                     If _chanceSpinCount = 51 Then
-                        If AppSettings.FlagThree Then
+                        If AppSettings.KeepReelLog Then
                             _logBuffer.Append("---- レイチャンス END ----" & vbCrLf)
                         End If
                         AppSettings.[Shared].Mode = "N"
                     End If
                 End If
-                If AppSettings.FlagThree Then
+                If AppSettings.KeepReelLog Then
                     ' A negative balance already shows its minus sign. Positive ones get an
                     ' explicit plus, e.g. 42 logs as "+00042" and -42 as "-00042".
-                    If AppSettings.IntValue5 < 0 Then
-                        _logBuffer.Append(Format(AppSettings.IntValue2, "0000:  ") & Format(AppSettings.IntValue2 - AppSettings.IntValue9, "0000  ") & Format(AppSettings.IntValue5, "00000  "))
+                    If AppSettings.Balance < 0 Then
+                        _logBuffer.Append(Format(AppSettings.GameNumber, "0000:  ") & Format(AppSettings.GameNumber - AppSettings.LastBonusGame, "0000  ") & Format(AppSettings.Balance, "00000  "))
                     Else
-                        _logBuffer.Append(Format(AppSettings.IntValue2, "0000:  ") & Format(AppSettings.IntValue2 - AppSettings.IntValue9, "0000  ") & Format(AppSettings.IntValue5, "+00000  "))
+                        _logBuffer.Append(Format(AppSettings.GameNumber, "0000:  ") & Format(AppSettings.GameNumber - AppSettings.LastBonusGame, "0000  ") & Format(AppSettings.Balance, "+00000  "))
                     End If
                 End If
                 ' Each normal spin costs 3 coins, charged before DrawEntry. The payout is added back
                 ' only when the role is not "X". The log line above shows the balance before this
                 ' charge.
-                AppSettings.IntValue5 = AppSettings.IntValue5 - 3
-                AppSettings.[Shared].DrawEntry(AppSettings.IntValue2, role, bonus, payout)
+                AppSettings.Balance = AppSettings.Balance - 3
+                AppSettings.[Shared].DrawEntry(AppSettings.GameNumber, role, bonus, payout)
                 If AppSettings.[Shared].CurrentMode = "RC" And role = "X" Then
-                    AppSettings.IntValue4 = AppSettings.IntValue4 + 1
+                    AppSettings.ChanceMissCount = AppSettings.ChanceMissCount + 1
                 End If
                 If role <> "X" Then
-                    AppSettings.IntValue5 = AppSettings.IntValue5 + payout
+                    AppSettings.Balance = AppSettings.Balance + payout
                 End If
-                If AppSettings.FlagThree Then
+                If AppSettings.KeepReelLog Then
                     Select Case role
                         Case "X"
                             _logBuffer.Append("ハズレ")
@@ -292,33 +292,33 @@ Partial Public Class MainForm
                     _logBuffer.Append(" " & CStr(payout) & vbCrLf)
                 End If
                 If role = "TR" Then
-                    If AppSettings.FlagThree Then
+                    If AppSettings.KeepReelLog Then
                         _logBuffer.Append("---- 暴走モード Start ----" & vbCrLf)
                     End If
                     ' A bonus on the same spin ends with Mode "N", replacing this.
                     AppSettings.[Shared].Mode = "BS"
                 End If
                 If bonus <> "X" Then
-                    ' The log's second column is the game minus IntValue9, i.e. games since the
+                    ' The log's second column is the game minus LastBonusGame, i.e. games since the
                     ' last bonus.
-                    AppSettings.IntValue9 = AppSettings.IntValue2
+                    AppSettings.LastBonusGame = AppSettings.GameNumber
                     _chanceSpinCount = 0
                     ' RunBonusSequence always ends by setting Mode to "N", so the REG chance
                     ' mode has to be set after it returns. Setting "RC" before the call would be
                     ' overwritten.
                     Call RunBonusSequence(bonus, 2)
                     If bonus = "REG" Then
-                        If AppSettings.FlagThree Then
+                        If AppSettings.KeepReelLog Then
                             _logBuffer.Append("---- レイチャンス Start ----" & vbCrLf)
                         End If
                         AppSettings.[Shared].Mode = "RC"
                     End If
                 End If
-                If AppSettings.IntValue2 <= 10000 Then
+                If AppSettings.GameNumber <= 10000 Then
                     ' The index is the game times 0.06, so game 10000 maps to 600 and _chartData
                     ' needs at least 601 entries. About every 17 games share a slot and the latest
                     ' wins. The value is the balance / 80, e.g. +8000 coins plots as 100.
-                    _chartData(CInt(AppSettings.IntValue2 * 0.06)) = CInt(AppSettings.IntValue5 / 80)
+                    _chartData(CInt(AppSettings.GameNumber * 0.06)) = CInt(AppSettings.Balance / 80)
                 End If
                 If _gameMode = "KA" And Not GameState.Finished Then
                     GameState.CheckRules()
@@ -326,17 +326,17 @@ Partial Public Class MainForm
                         Exit For
                     End If
                 End If
-                If AppSettings.IntValue2 <= 10000 And AppSettings.IntValue2 Mod 100 = 0 And Not (_gameMode = "KA") Then
+                If AppSettings.GameNumber <= 10000 And AppSettings.GameNumber Mod 100 = 0 And Not (_gameMode = "KA") Then
                     GameState.UpdateStats()
                 End If
                 ' RefreshDisplay filters further by game count, so this only limits how often it
                 ' is checked.
-                If AppSettings.IntValue2 Mod 100 = 0 Then
+                If AppSettings.GameNumber Mod 100 = 0 Then
                     Call RefreshDisplay()
                 End If
             Next
-            If AppSettings.FlagThree Then
-                _logBuffer.Append("---- " & CStr(AppSettings.IntValue8) & "G End----" & vbCrLf)
+            If AppSettings.KeepReelLog Then
+                _logBuffer.Append("---- " & CStr(AppSettings.GameLimit) & "G End----" & vbCrLf)
             End If
         Catch ex As Exception
             Call ShowError(ex)
@@ -375,47 +375,47 @@ Partial Public Class MainForm
             End If
             ' _selectedIndex / 10 is one hundredth of the entered count's magnitude, e.g. "8000"
             ' gives 1000 / 10 = 100. This is only reached on multiples of 100, from PlaySpins.
-            If AppSettings.IntValue2 Mod (_selectedIndex / 10) = 0 Or AppSettings.IntValue2 Mod 10000 = 0 Or AppSettings.IntValue2 = AppSettings.IntValue8 Then
+            If AppSettings.GameNumber Mod (_selectedIndex / 10) = 0 Or AppSettings.GameNumber Mod 10000 = 0 Or AppSettings.GameNumber = AppSettings.GameLimit Then
                 shouldRefresh = True
             End If
             If shouldRefresh Then
-                Me.TextBox11.Text = AppSettings.IntValue2
-                Me.TextBox2.Text = AppSettings.IntValue5
+                Me.TextBox11.Text = AppSettings.GameNumber
+                Me.TextBox2.Text = AppSettings.Balance
                 Me.TextBox3.Text = AppSettings.[Shared].BonusHits(0)
                 Me.TextBox4.Text = AppSettings.[Shared].BonusHits(1)
                 Me.TextBox5.Text = AppSettings.[Shared].BonusHits(2)
                 Me.TextBox6.Text = AppSettings.[Shared].BonusHits(3)
-                Me.TextBox7.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].BonusHits(0) * 1.0, "0.0"))
-                Me.TextBox8.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].BonusHits(1) * 1.0, "0.0"))
-                Me.TextBox9.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].BonusHits(2) * 1.0, "0.0"))
-                Me.TextBox10.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].BonusHits(3) * 1.0, "0.0"))
+                Me.TextBox7.Text = FormatRatio(Format(AppSettings.GameNumber * 1.0 / AppSettings.[Shared].BonusHits(0) * 1.0, "0.0"))
+                Me.TextBox8.Text = FormatRatio(Format(AppSettings.GameNumber * 1.0 / AppSettings.[Shared].BonusHits(1) * 1.0, "0.0"))
+                Me.TextBox9.Text = FormatRatio(Format(AppSettings.GameNumber * 1.0 / AppSettings.[Shared].BonusHits(2) * 1.0, "0.0"))
+                Me.TextBox10.Text = FormatRatio(Format(AppSettings.GameNumber * 1.0 / AppSettings.[Shared].BonusHits(3) * 1.0, "0.0"))
                 Me.TextBox12.Text = AppSettings.[Shared].PayoutHits(1)
                 Me.TextBox13.Text = AppSettings.[Shared].PayoutHits(2)
                 Me.TextBox14.Text = AppSettings.[Shared].PayoutHits(3)
-                Me.TextBox15.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].PayoutHits(1) * 1.0, "0.00"))
-                Me.TextBox16.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].PayoutHits(2) * 1.0, "0.00"))
-                Me.TextBox17.Text = FormatRatio(Format(AppSettings.IntValue2 * 1.0 / AppSettings.[Shared].PayoutHits(3) * 1.0, "0.00"))
+                Me.TextBox15.Text = FormatRatio(Format(AppSettings.GameNumber * 1.0 / AppSettings.[Shared].PayoutHits(1) * 1.0, "0.00"))
+                Me.TextBox16.Text = FormatRatio(Format(AppSettings.GameNumber * 1.0 / AppSettings.[Shared].PayoutHits(2) * 1.0, "0.00"))
+                Me.TextBox17.Text = FormatRatio(Format(AppSettings.GameNumber * 1.0 / AppSettings.[Shared].PayoutHits(3) * 1.0, "0.00"))
                 Me.TextBox18.Text = AppSettings.[Shared].BonusPayoutHits(2)
                 Me.TextBox19.Text = AppSettings.[Shared].BonusPayoutHits(3)
-                ' Bonus ratios divide by IntValue3, the bonus spin counter, not by the game count.
-                Me.TextBox20.Text = FormatRatio(Format(AppSettings.IntValue3 * 1.0 / AppSettings.[Shared].BonusPayoutHits(2) * 1.0, "0.00"))
-                Me.TextBox21.Text = FormatRatio(Format(AppSettings.IntValue3 * 1.0 / AppSettings.[Shared].BonusPayoutHits(3) * 1.0, "0.00"))
-                Me.TextBox22.Text = AppSettings.IntValue4
+                ' Bonus ratios divide by BonusGameNumber, the bonus spin counter, not by the game count.
+                Me.TextBox20.Text = FormatRatio(Format(AppSettings.BonusGameNumber * 1.0 / AppSettings.[Shared].BonusPayoutHits(2) * 1.0, "0.00"))
+                Me.TextBox21.Text = FormatRatio(Format(AppSettings.BonusGameNumber * 1.0 / AppSettings.[Shared].BonusPayoutHits(3) * 1.0, "0.00"))
+                Me.TextBox22.Text = AppSettings.ChanceMissCount
                 ' Spins in chance mode per miss ("X") during chance mode.
-                Me.TextBox23.Text = FormatRatio(Format(_itemCount * 1.0 / AppSettings.IntValue4 * 1.0, "0.00"))
-                Me.NameTextBox.Text = AppSettings.IntValue7
-                Me.EmailTextBox.Text = AppSettings.IntValue6
-                If AppSettings.IntValue2 > 0 Then
+                Me.TextBox23.Text = FormatRatio(Format(_itemCount * 1.0 / AppSettings.ChanceMissCount * 1.0, "0.00"))
+                Me.NameTextBox.Text = AppSettings.PlayerTotal
+                Me.EmailTextBox.Text = AppSettings.RivalTotal
+                If AppSettings.GameNumber > 0 Then
                     ' Projects the balance over 8000 games, e.g. -600 after 2000 games shows
                     ' -2400.
-                    Me.TextBox25.Text = CInt(AppSettings.IntValue5 / AppSettings.IntValue2 * 8000)
+                    Me.TextBox25.Text = CInt(AppSettings.Balance / AppSettings.GameNumber * 8000)
                 Else
                     Me.TextBox25.Text = 0
                 End If
                 If _gameMode = "KA" And Not _isLoaded Then
-                    Me.NameTextBox.Text = AppSettings.IntValue7
-                    Me.EmailTextBox.Text = AppSettings.IntValue6
-                    If AppSettings.IntValue1 >= 20 Then
+                    Me.NameTextBox.Text = AppSettings.PlayerTotal
+                    Me.EmailTextBox.Text = AppSettings.RivalTotal
+                    If AppSettings.RoundNumber >= 20 Then
                         Me.ScoreSheetButton.Enabled = True
                     Else
                         Me.ScoreSheetButton.Enabled = False
@@ -423,7 +423,7 @@ Partial Public Class MainForm
                 End If
                 ' And binds tighter than Or, so this reads as games 1 to 10000, on a multiple of
                 ' 100, and either not KA or RowMain present.
-                If AppSettings.IntValue2 <= 10000 And AppSettings.IntValue2 > 0 AndAlso (AppSettings.IntValue2 Mod 100 = 0 And Not (_gameMode = "KA") Or AppSettings.IntValue2 Mod 100 = 0 And Not IsNothing(GameState.RowMain)) Then
+                If AppSettings.GameNumber <= 10000 And AppSettings.GameNumber > 0 AndAlso (AppSettings.GameNumber Mod 100 = 0 And Not (_gameMode = "KA") Or AppSettings.GameNumber Mod 100 = 0 And Not IsNothing(GameState.RowMain)) Then
                     Me.PhoneTextBox.Text = Format(GameState.RowMain(0), "0.0")
                     Me.AddressTextBox.Text = Format(GameState.RowMain(1), "0.0")
                     Me.CityTextBox.Text = Format(GameState.RowMain(2), "0.0")
@@ -475,7 +475,7 @@ Partial Public Class MainForm
         Dim smallHits, limit, totalPayout, netGain As Integer
         Try
             startType = bonusType
-            If AppSettings.FlagThree Then
+            If AppSettings.KeepReelLog Then
                 Select Case bonusType
                     Case "R7"
                         _logBuffer.Append("---- 赤７ ----" & vbCrLf)
@@ -497,14 +497,14 @@ Partial Public Class MainForm
             Do
                 ' Bonus spins charge the bet passed in, 2 from PlaySpins. The logged balance is
                 ' after the bet but before the payout is added at the end of the loop.
-                AppSettings.IntValue5 = AppSettings.IntValue5 - bet
-                AppSettings.[Shared].DrawEntry(AppSettings.IntValue3, role, bonusType, payout)
-                If AppSettings.IntValue5 < 0 Then
-                    If AppSettings.FlagThree Then
-                        _logBuffer.Append("--> " & Format(AppSettings.IntValue5, "00000  "))
+                AppSettings.Balance = AppSettings.Balance - bet
+                AppSettings.[Shared].DrawEntry(AppSettings.BonusGameNumber, role, bonusType, payout)
+                If AppSettings.Balance < 0 Then
+                    If AppSettings.KeepReelLog Then
+                        _logBuffer.Append("--> " & Format(AppSettings.Balance, "00000  "))
                     End If
-                ElseIf AppSettings.FlagThree Then
-                    _logBuffer.Append("--> " & Format(AppSettings.IntValue5, "+00000  "))
+                ElseIf AppSettings.KeepReelLog Then
+                    _logBuffer.Append("--> " & Format(AppSettings.Balance, "+00000  "))
                 End If
                 totalPayout = totalPayout + payout
                 ' netGain counts payout minus bet per spin, e.g. a payout of 15 on a bet of 2 adds
@@ -513,7 +513,7 @@ Partial Public Class MainForm
                 If role = "B" Or role = "S" Then
                     smallHits = smallHits + 1
                 End If
-                If AppSettings.FlagThree Then
+                If AppSettings.KeepReelLog Then
                     Select Case role
                         Case "X"
                             _logBuffer.Append("ハズレ")
@@ -530,10 +530,10 @@ Partial Public Class MainForm
                     End Select
                     _logBuffer.Append(" " & Format(payout, "#0") & " " & CStr(totalPayout) & " " & CStr(netGain) & vbCrLf)
                 End If
-                AppSettings.IntValue5 = AppSettings.IntValue5 + payout
-                AppSettings.IntValue3 = AppSettings.IntValue3 + 1
+                AppSettings.Balance = AppSettings.Balance + payout
+                AppSettings.BonusGameNumber = AppSettings.BonusGameNumber + 1
             Loop While totalPayout <= limit AndAlso Not (startType = "REG" And smallHits = 4)
-            If AppSettings.FlagThree Then
+            If AppSettings.KeepReelLog Then
                 ' startType, as each DrawEntry above has overwritten bonusType.
                 Select Case startType
                     Case "R7"

@@ -78,8 +78,8 @@ Public Class GameRound
                 Me.judgeText = ""
 
                 'まず基本の表示
-                If AppSettings.IntValue2 Mod 100 = 0 Then
-                    ' Rows are rebuilt only here. Every later check also needs IntValue2 Mod 100 =
+                If AppSettings.GameNumber Mod 100 = 0 Then
+                    ' Rows are rebuilt only here. Every later check also needs GameNumber Mod 100 =
                     ' 0, including 200 and 7000, so the rules always read rows refreshed in this
                     ' same call.
                     Call Me.UpdateStats()
@@ -87,19 +87,19 @@ Public Class GameRound
 
 
                 '区間Bの表示
-                If AppSettings.IntValue2 >= 600 And AppSettings.IntValue2 Mod 100 = 0 Then
+                If AppSettings.GameNumber >= 600 And AppSettings.GameNumber Mod 100 = 0 Then
 
                     value = AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("B"))
 
-                    ' Even and odd hundreds keep separate baselines, IntValue11 and IntValue10, so
+                    ' Even and odd hundreds keep separate baselines, EvenBellBaseline and OddBellBaseline, so
                     ' each checkpoint is compared with the value stored two checkpoints (200
                     ' games) earlier. At 800 games, 8 Mod 2 = 0, so it reads what was stored at
                     ' 600. The baseline stored is the bell count, even where value has become the
                     ' row sum.
-                    If (AppSettings.IntValue2 / 100) Mod 2 = 0 Then
+                    If (AppSettings.GameNumber / 100) Mod 2 = 0 Then
                         '偶数回の場合
 
-                        If value - AppSettings.IntValue11 <= 16 Then
+                        If value - AppSettings.EvenBellBaseline <= 16 Then
 
                             '区間Bの取得
                             value = Me.ComputeRowSums()
@@ -116,12 +116,12 @@ Public Class GameRound
                         End If
 
                         '経過を格納(偶)
-                        AppSettings.IntValue11 = AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("B"))
+                        AppSettings.EvenBellBaseline = AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("B"))
 
                     Else
                         '奇数の場合
 
-                        If value - AppSettings.IntValue10 <= 16 Then
+                        If value - AppSettings.OddBellBaseline <= 16 Then
 
                             '区間Bの取得
                             value = Me.ComputeRowSums()
@@ -136,14 +136,14 @@ Public Class GameRound
                         End If
 
                         '経過を格納(奇)
-                        AppSettings.IntValue10 = AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("B"))
+                        AppSettings.OddBellBaseline = AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("B"))
 
                     End If
                 End If
 
 
                 '連荘中でない場合
-                If Me.Finished = False And AppSettings.IntValue2 Mod 200 = 0 Then
+                If Me.Finished = False And AppSettings.GameNumber Mod 200 = 0 Then
 
                     ' The rules below run in this order, and the first one that stores sets
                     ' Finished, which skips the rest. A check that throws returns Nothing, and
@@ -159,7 +159,7 @@ Public Class GameRound
 
 
                 '連荘中でない場合
-                If Me.Finished = False And AppSettings.IntValue2 Mod 100 = 0 Then
+                If Me.Finished = False And AppSettings.GameNumber Mod 100 = 0 Then
 
                     Me.judgeText = Me.CheckStopRules()
 
@@ -172,7 +172,7 @@ Public Class GameRound
 
 
                 '連荘中でない場合
-                If Me.Finished = False And AppSettings.IntValue5 < -300 And AppSettings.IntValue2 >= 600 And AppSettings.IntValue2 Mod 100 = 0 Then
+                If Me.Finished = False And AppSettings.Balance < -300 And AppSettings.GameNumber >= 600 And AppSettings.GameNumber Mod 100 = 0 Then
 
                     ' CheckStopLoss and CheckLowRc share the same entry condition. If the
                     ' stop-loss stores, Finished keeps CheckLowRc from running.
@@ -188,7 +188,7 @@ Public Class GameRound
                 End If
 
                 '連荘中でない場合
-                If Me.Finished = False And AppSettings.IntValue5 < -300 And AppSettings.IntValue2 >= 600 And AppSettings.IntValue2 Mod 100 = 0 Then
+                If Me.Finished = False And AppSettings.Balance < -300 And AppSettings.GameNumber >= 600 And AppSettings.GameNumber Mod 100 = 0 Then
 
                     Me.judgeText = Me.CheckLowRc()
 
@@ -202,7 +202,7 @@ Public Class GameRound
                 End If
 
                 '連荘中でない場合出玉を満たしている場合
-                If Me.Finished = False And AppSettings.IntValue2 Mod 100 = 0 And AppSettings.IntValue5 >= 400 Then
+                If Me.Finished = False And AppSettings.GameNumber Mod 100 = 0 And AppSettings.Balance >= 400 Then
 
                     Me.judgeText = Me.CheckWinEscape()
 
@@ -215,7 +215,7 @@ Public Class GameRound
 
 
                 '完走の場合表示
-                If Me.Finished = False And AppSettings.IntValue2 = 7000 Then
+                If Me.Finished = False And AppSettings.GameNumber = 7000 Then
 
                     ' This applies only at exactly 7000 games, and only if no earlier rule stored
                     ' a result.
@@ -246,31 +246,31 @@ Public Class GameRound
             Select Case inf
 
                 Case "P"
-                    ' "P" records GNO as IntValue2 − 1 and keeps its running total in IntValue7.
-                    ' "K" uses IntValue6, so the two totals never mix.
-                    AppSettings.IntValue7 = AppSettings.IntValue7 + AppSettings.IntValue5
+                    ' "P" records GNO as GameNumber − 1 and keeps its running total in PlayerTotal.
+                    ' "K" uses RivalTotal, so the two totals never mix.
+                    AppSettings.PlayerTotal = AppSettings.PlayerTotal + AppSettings.Balance
                     str = "INSERT INTO KAT (PLAYER,PNO,GNO,COIN,TCOIN,CONF,REASON,PARAM,C1) VALUES "
                     ' Single quotes in text are doubled so they stay inside the SQL literal.
                     ' Numbers go in through CStr without quotes.
-                    str = str & "('P'" & "," & CStr(AppSettings.IntValue1) & "," & CStr(AppSettings.IntValue2 - 1) & "," & CStr(AppSettings.IntValue5) & "," & CStr(AppSettings.IntValue7) & "," & AppSettings.[Shared].Confidence & _
+                    str = str & "('P'" & "," & CStr(AppSettings.RoundNumber) & "," & CStr(AppSettings.GameNumber - 1) & "," & CStr(AppSettings.Balance) & "," & CStr(AppSettings.PlayerTotal) & "," & AppSettings.[Shared].Confidence & _
                                 ",'" & Replace(Me.judgeText, "'", "''") & "'" & ",0,'" & "0" & "')"
 
                 Case "K"
 
                     ' K rows are built only when LicenseCode is 114.
                     If Me.owner.LicenseCode = 114 Then
-                        AppSettings.IntValue6 = AppSettings.IntValue6 + AppSettings.IntValue5
+                        AppSettings.RivalTotal = AppSettings.RivalTotal + AppSettings.Balance
                         str = "INSERT INTO KAT (PLAYER,PNO,GNO,COIN,TCOIN,CONF,REASON,PARAM,C1) VALUES "
-                        str = str & "('K'" & "," & CStr(AppSettings.IntValue1) & "," & CStr(AppSettings.IntValue2) & "," & CStr(AppSettings.IntValue5) & "," & CStr(AppSettings.IntValue6) & "," & AppSettings.[Shared].Confidence & _
-                        ",'" & Replace(Me.judgeText, "'", "''") & "'" & "," & CStr(AppSettings.LowerBound) & ",'" & Replace(Me.owner.CurrentSetting, "'", "''") & "')"
+                        str = str & "('K'" & "," & CStr(AppSettings.RoundNumber) & "," & CStr(AppSettings.GameNumber) & "," & CStr(AppSettings.Balance) & "," & CStr(AppSettings.RivalTotal) & "," & AppSettings.[Shared].Confidence & _
+                        ",'" & Replace(Me.judgeText, "'", "''") & "'" & "," & CStr(AppSettings.TrialNumber) & ",'" & Replace(Me.owner.CurrentSetting, "'", "''") & "')"
 
                     End If
 
             End Select
 
             'kat書き込み
-            If AppSettings.FlagOne = True Then
-                ' FlagOne sends each statement to exactly one of the two receivers.
+            If AppSettings.WriteToLogger = True Then
+                ' WriteToLogger sends each statement to exactly one of the two receivers.
                 Me.owner.Logger.ExecuteCommand(str)
             Else
                 Me.owner.Database.ExecuteUpdate(str)
@@ -294,7 +294,7 @@ Public Class GameRound
 
             With Me.owner
                 'まず各項目を入れる
-                Me.Stats.Coefficient11 = AppSettings.IntValue2
+                Me.Stats.Coefficient11 = AppSettings.GameNumber
 
                 '各数値を格納－－－
                 Me.Stats.Coefficient1 = AppSettings.[Shared].BonusHits(AppSettings.[Shared].Bonuses.IndexOf("R7"))
@@ -308,13 +308,13 @@ Public Class GameRound
 
                 'リスト各種作成－－－
                 Me.RowMain = Me.Stats.CalculateWeightsBonus()
-                Me.RowB = Me.Stats.CalculatePercentages("B", AppSettings.IntValue2, CInt(Me.Stats.Coefficient5))
-                Me.RowSc = Me.Stats.CalculatePercentages("SC", AppSettings.IntValue2, CInt(Me.Stats.Coefficient6 + Me.Stats.Coefficient7))
+                Me.RowB = Me.Stats.CalculatePercentages("B", AppSettings.GameNumber, CInt(Me.Stats.Coefficient5))
+                Me.RowSc = Me.Stats.CalculatePercentages("SC", AppSettings.GameNumber, CInt(Me.Stats.Coefficient6 + Me.Stats.Coefficient7))
                 ''終了－－－
 
 
                 '合成変数に格納－－－
-                Me.Stats.Coefficient12 = AppSettings.IntValue3  '参照G数
+                Me.Stats.Coefficient12 = AppSettings.BonusGameNumber  '参照G数
                 Me.Stats.Coefficient8 = AppSettings.[Shared].BonusPayoutHits(AppSettings.[Shared].Payouts.IndexOf("S"))
                 Me.Stats.Coefficient9 = AppSettings.[Shared].BonusPayoutHits(AppSettings.[Shared].Payouts.IndexOf("C"))
 
@@ -322,7 +322,7 @@ Public Class GameRound
 
                 ' Each REG counts as 50, so 4 REG gives 200.
                 Me.Stats.Coefficient13 = AppSettings.[Shared].BonusHits(AppSettings.[Shared].Bonuses.IndexOf("REG")) * 50 '参照REG出玉
-                Me.Stats.Coefficient10 = AppSettings.IntValue4
+                Me.Stats.Coefficient10 = AppSettings.ChanceMissCount
                 Me.RowFourth = Me.Stats.CalculateWeightsSecond()
 
 
@@ -353,11 +353,11 @@ Public Class GameRound
 
                 'まずBから
 
-                If AppSettings.IntValue2 >= 300 Then
+                If AppSettings.GameNumber >= 300 Then
 
                     ' The B limit grows linearly with games. At 300 games it is 0.1273 × 300 −
                     ' 13.658 = 24.532, and with the 0.95 margin it is 23.3054.
-                    limit = 0.1273 * AppSettings.IntValue2 - 13.658
+                    limit = 0.1273 * AppSettings.GameNumber - 13.658
 
                     If AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("B")) <= limit * 0.95 Then
 
@@ -369,10 +369,10 @@ Public Class GameRound
 
                 'S+C
 
-                If AppSettings.IntValue2 >= 400 Then
+                If AppSettings.GameNumber >= 400 Then
 
                     ' At 400 games this gives 6.8 − 5.6677 = 1.1323, and 1.0757 after × 0.95.
-                    limit = 0.017 * AppSettings.IntValue2 - 5.6677
+                    limit = 0.017 * AppSettings.GameNumber - 5.6677
 
                     If AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("S")) + AppSettings.[Shared].PayoutHits(AppSettings.[Shared].Payouts.IndexOf("C")) <= limit * 0.95 Then
 
@@ -383,10 +383,10 @@ Public Class GameRound
                 End If
 
                 'Y7+REGの場合
-                If AppSettings.IntValue2 >= 1000 Then
+                If AppSettings.GameNumber >= 1000 Then
 
                     ' At 1000 games the limit is −0.4513, and at 2000 games it is 1.9487.
-                    limit = 0.0024 * AppSettings.IntValue2 - 2.8513
+                    limit = 0.0024 * AppSettings.GameNumber - 2.8513
 
                     If AppSettings.[Shared].BonusHits(AppSettings.[Shared].Bonuses.IndexOf("Y7")) + AppSettings.[Shared].BonusHits(AppSettings.[Shared].Bonuses.IndexOf("REG")) <= limit * 1 Then
 
@@ -493,16 +493,16 @@ Public Class GameRound
             ' Up to 600 games both factors apply: 1.07 × 1.07 = 1.1449, so 40 becomes 45.796. From
             ' 601 to 1000 only one factor applies. The ConfigP1Rows index is games / 100, which is
             ' exact because callers run at multiples of 100.
-            If AppSettings.IntValue2 <= 600 Then
+            If AppSettings.GameNumber <= 600 Then
                 average = average * 1.07
             End If
 
-            If AppSettings.IntValue2 <= 1000 Then
+            If AppSettings.GameNumber <= 1000 Then
                 average = average * 1.07
             End If
 
             'まず区間Bの平均が下まわっているか判定
-            If average < Me.owner.ConfigP1Rows(CInt(AppSettings.IntValue2 / 100)) Then
+            If average < Me.owner.ConfigP1Rows(CInt(AppSettings.GameNumber / 100)) Then
 
                 '集中不足なら低平均
                 If Me.CountAboveThreshold() = 0 Then
@@ -528,7 +528,7 @@ Public Class GameRound
         Try
 
             '400ゲームに満たない場合無条件OK
-            If AppSettings.IntValue2 <= 400 Then
+            If AppSettings.GameNumber <= 400 Then
                 Return "CONT"
             End If
 
@@ -536,19 +536,19 @@ Public Class GameRound
             average = Me.SumFilteredAllRows()
 
             '600ゲームに満たない場合少し上げる
-            If AppSettings.IntValue2 <= 600 Then
+            If AppSettings.GameNumber <= 600 Then
                 ' Up to 600 games the factor is 1.02 × 1.02 = 1.0404. From 601 to 1000 games it is
                 ' 1.02.
                 average = average * 1.02
             End If
 
             '1000ゲームに満たない場合少し上げる
-            If AppSettings.IntValue2 <= 1000 Then
+            If AppSettings.GameNumber <= 1000 Then
                 average = average * 1.02
             End If
 
             'まずS+Cの平均が下回ってないか判定
-            If average < Me.owner.ConfigP2Rows(CInt(AppSettings.IntValue2 / 100)) Then
+            If average < Me.owner.ConfigP2Rows(CInt(AppSettings.GameNumber / 100)) Then
 
                 '　上記が偽で、集中不足ならマイナス
                 If Me.CountAboveThreshold() < 2 Then
@@ -667,18 +667,18 @@ Public Class GameRound
         Try
 
             '初期回数に満たない場合初期ステージ
-            If AppSettings.IntValue2 <= 200 Then
+            If AppSettings.GameNumber <= 200 Then
                 Return "CONT"
             End If
 
             '予定値の算出(*1.45)
-            expected = -0.00000001 * (AppSettings.IntValue2 ^ 3) + 0.0001 * (AppSettings.IntValue2 ^ 2) - 0.5615 * AppSettings.IntValue2 + 4.3414
+            expected = -0.00000001 * (AppSettings.GameNumber ^ 3) + 0.0001 * (AppSettings.GameNumber ^ 2) - 0.5615 * AppSettings.GameNumber + 4.3414
             ' At 1000 games the cubic gives −10 + 100 − 561.5 + 4.3414 = −467.1586, and × 1.45 =
-            ' −677.38. IntValue5 must fall below that, and the B subtotal below 37, for the stop.
+            ' −677.38. Balance must fall below that, and the B subtotal below 37, for the stop.
             expected = expected * 1.45
 
             '余裕拡大中判定
-            If AppSettings.IntValue5 < expected Then
+            If AppSettings.Balance < expected Then
 
                 If Me.SumFilteredRowsB() < 37 Then
                     Return "損切り"
@@ -736,18 +736,18 @@ Public Class GameRound
         Try
 
             '800ゲームに満たない場合初期ステージ
-            If AppSettings.IntValue2 <= 800 Then
+            If AppSettings.GameNumber <= 800 Then
                 Return "CONT"
             End If
 
             '初期平均値
-            average = Me.owner.ConfigP2Rows(CInt(AppSettings.IntValue2 / 100))
+            average = Me.owner.ConfigP2Rows(CInt(AppSettings.GameNumber / 100))
 
             '現在傾き
             current = Me.SumFilteredAllRows()
 
             '予定傾き(仮)
-            expected = -0.00000000001 * (AppSettings.IntValue2 ^ 3) + 0.0000002 * (AppSettings.IntValue2 ^ 2) - 0.0025 * AppSettings.IntValue2 + 49.971
+            expected = -0.00000000001 * (AppSettings.GameNumber ^ 3) + 0.0000002 * (AppSettings.GameNumber ^ 2) - 0.0025 * AppSettings.GameNumber + 49.971
 
             '判定(今回は小数点以下が1.2を超える平均下回り)
             If expected * 1.2 < Me.SumRowB() Then

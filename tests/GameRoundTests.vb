@@ -25,11 +25,11 @@ Public Class GameRoundTests
                                  Dim form = u.Start()
                                  Dim rival = Round(form, Row(20, 20, 21, 13, 13, 13))
                                  Assert.Equal(0, rival.CountAboveThreshold())
-                                 AppSettings.IntValue2 = 1100
+                                 AppSettings.GameNumber = 1100
                                  Assert.Equal("低平均", rival.CheckLowMean())
-                                 AppSettings.IntValue2 = 1000
+                                 AppSettings.GameNumber = 1000
                                  Assert.Equal("CONT", rival.CheckLowMean())
-                                 AppSettings.IntValue2 = 1100
+                                 AppSettings.GameNumber = 1100
                                  ' A list too short to count shows the error and stops nothing.
                                  rival.RowFourth = Row(25, 25, 25)
                                  Assert.Equal("CONT", rival.CheckLowMean())
@@ -39,7 +39,7 @@ Public Class GameRoundTests
                                  Assert.Equal("CONT", rival.CheckLowMean())
                                  ' S+C allows one high list, and waits until 400 games.
                                  Assert.Equal("低平均", rival.CheckLowMeanSecond())
-                                 AppSettings.IntValue2 = 400
+                                 AppSettings.GameNumber = 400
                                  Assert.Equal("CONT", rival.CheckLowMeanSecond())
                              End Sub)
         Assert.Equal(New String() {"エラー:エラーが発生しました。" & vbCrLf & "お手数ですがやり直してください。"}, session.Boxes.ToArray())
@@ -51,7 +51,7 @@ Public Class GameRoundTests
                                  Dim form = u.Start()
                                  Dim rival = Round(form, Row(20, 20, 20, 20, 10, 10))
                                  AppSettings.[Shared].ResetCounters()
-                                 AppSettings.IntValue2 = 300
+                                 AppSettings.GameNumber = 300
                                  ' The bell line at 300 games is (0.1273 × 300 − 13.658) × 0.95 = 23.3.
                                  AppSettings.[Shared].PayoutHits(1) = 23
                                  Assert.Equal("BEL", rival.CheckEarlyExit())
@@ -59,9 +59,9 @@ Public Class GameRoundTests
                                  Assert.Equal("CONT", rival.CheckEarlyExit())
                                  ' A high B subtotal with a low overall mean escapes with the win.
                                  rival.RowB = Row(0, 0, 0, 20, 20, 20)
-                                 AppSettings.IntValue2 = 900
+                                 AppSettings.GameNumber = 900
                                  Assert.Equal("勝逃げ", rival.CheckWinEscape())
-                                 AppSettings.IntValue2 = 800
+                                 AppSettings.GameNumber = 800
                                  Assert.Equal("CONT", rival.CheckWinEscape())
                              End Sub)
         Assert.Empty(session.Boxes)
@@ -78,12 +78,12 @@ Public Class GameRoundTests
                                  machine.BonusHits(0) = 1 : machine.BonusHits(1) = 1 : machine.BonusHits(2) = 2 : machine.BonusHits(3) = 2
                                  machine.PayoutHits(1) = 85 : machine.PayoutHits(2) = 7 : machine.PayoutHits(3) = 7
                                  machine.BonusPayoutHits(2) = 10 : machine.BonusPayoutHits(3) = 6
-                                 AppSettings.IntValue3 = 100 : AppSettings.IntValue4 = 2 : AppSettings.IntValue5 = 0
-                                 AppSettings.IntValue2 = 600
-                                 AppSettings.IntValue11 = 75
+                                 AppSettings.BonusGameNumber = 100 : AppSettings.ChanceMissCount = 2 : AppSettings.Balance = 0
+                                 AppSettings.GameNumber = 600
+                                 AppSettings.EvenBellBaseline = 75
                                  rival.CheckRules()
                                  Assert.False(rival.Finished)
-                                 Assert.Equal(85, AppSettings.IntValue11)
+                                 Assert.Equal(85, AppSettings.EvenBellBaseline)
                              End Sub)
         Assert.Empty(session.Boxes)
     End Sub

@@ -20,8 +20,8 @@ Public Class MenuTests
                                                 Return String.Join(",", form.TextBox2.Text, form.TextBox3.Text, form.TextBox6.Text, form.TextBox12.Text, form.TextBox13.Text)
                                             End Function
                                  Dim first As String = play()
-                                 Assert.Equal(1000.0, AppSettings.UpperBound)
-                                 Assert.True(AppSettings.FlagFour)
+                                 Assert.Equal(1000.0, AppSettings.SeedBase)
+                                 Assert.True(AppSettings.KeepHallSeed)
                                  ' The next Start is the next round, so seed 999 gives the same seed sum.
                                  seed = "999"
                                  Assert.Equal(first, play())
@@ -29,8 +29,8 @@ Public Class MenuTests
                                  Assert.Equal(first, play())
                                  seed = "abc"
                                  form.SeedMenuItem.PerformClick()
-                                 Assert.Equal(998.0, AppSettings.UpperBound)
-                                 AppSettings.FlagFour = False
+                                 Assert.Equal(998.0, AppSettings.SeedBase)
+                                 AppSettings.KeepHallSeed = False
                              End Sub)
         Assert.Empty(session.Boxes)
     End Sub

@@ -6,7 +6,7 @@ Public Class SimulatorTests
         Dim session = Ui.Run(Sub(u)
                                  Dim form = u.Start()
                                  ' A fixed seed, as 乱数シード設定 sets it, so that each run plays the same games.
-                                 AppSettings.UpperBound = 0
+                                 AppSettings.SeedBase = 0
                                  form.ComboBox1.SelectedItem = "6"
                                  form.TextBox1.Text = "30000"
                                  form.Button1.PerformClick()
