@@ -9,18 +9,18 @@ Partial Public Class MainForm
 
     Dim _gameMode As String
     Dim _savedTotal As Integer
-    Dim _itemCount As Integer
+    Dim _chanceGameTotal As Integer
     Dim _chanceSpinCount As Integer
     Dim _coinsLeft As Integer
-    Dim _selectedIndex As Integer
+    Dim _gameStep As Integer
     Dim _defaultColor As Color
     Dim _chartData() As Integer
-    Dim _isLoaded As Boolean
-    Dim _isDirty As Boolean
+    Dim _batchRunning As Boolean
+    Dim _guessMade As Boolean
     Dim _gameGridBinder As GridFormatter
     Dim _playerGridBinder As GridFormatter
     Dim _rivalGridBinder As GridFormatter
-    Public CurrentSetting As String
+    Public JudgeValue As String
     Public LicenseCode As Integer = 323
     Public LicenseLine As String
     Public Database As AccessDatabase
@@ -28,17 +28,17 @@ Partial Public Class MainForm
     Dim GameState As GameRound
 
     ''' <summary>
-    ''' Each bet handler plays one call of PlaySpins and charges a fixed cost: 1 coin at index 100,
-    ''' 5 at 500 and 10 at 1000. The three handlers differ only in these two numbers.
+    ''' Each bet handler plays one call of PlaySpins and charges a fixed cost: 1 point for 100 games,
+    ''' 5 for 500 and 10 for 1000. The three handlers differ only in these two numbers.
     ''' </summary>
     Private Sub OnSmallBetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrainerBet100Button.Click, HallBet100Button.Click
         Try
-            _selectedIndex = 100
+            _gameStep = 100
             ' With LicenseCode 323, GameState is marked finished before the spins are played.
             If LicenseCode = 323 Then
                 GameState.Finished = True
             End If
-            PlaySpins(1, _selectedIndex)
+            PlaySpins(1, _gameStep)
             _coinsLeft = _coinsLeft - 1
             If _gameMode = "TR" Then
                 SearchTextBox.Text = _coinsLeft
@@ -47,7 +47,7 @@ Partial Public Class MainForm
                 NextMachineButton.Enabled = True
                 ContactGroupBox.Visible = False
             End If
-            If _isDirty = False Then
+            If _guessMade = False Then
                 ApplyButton.BackColor = _defaultColor
                 ClearButton.BackColor = _defaultColor
                 PrintButton.BackColor = _defaultColor
@@ -69,11 +69,11 @@ Partial Public Class MainForm
 
     Private Sub OnMediumBetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrainerBet500Button.Click, HallBet500Button.Click
         Try
-            _selectedIndex = 500
+            _gameStep = 500
             If LicenseCode = 323 Then
                 GameState.Finished = True
             End If
-            PlaySpins(1, _selectedIndex)
+            PlaySpins(1, _gameStep)
             _coinsLeft = _coinsLeft - 5
             If _gameMode = "TR" Then
                 SearchTextBox.Text = _coinsLeft
@@ -82,7 +82,7 @@ Partial Public Class MainForm
                 NextMachineButton.Enabled = True
                 ContactGroupBox.Visible = False
             End If
-            If _isDirty = False Then
+            If _guessMade = False Then
                 ApplyButton.BackColor = _defaultColor
                 ClearButton.BackColor = _defaultColor
                 PrintButton.BackColor = _defaultColor
@@ -104,11 +104,11 @@ Partial Public Class MainForm
 
     Private Sub OnLargeBetClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrainerBet1000Button.Click, HallBet1000Button.Click
         Try
-            _selectedIndex = 1000
+            _gameStep = 1000
             If LicenseCode = 323 Then
                 GameState.Finished = True
             End If
-            PlaySpins(1, _selectedIndex)
+            PlaySpins(1, _gameStep)
             _coinsLeft = _coinsLeft - 10
             If _gameMode = "TR" Then
                 SearchTextBox.Text = _coinsLeft
@@ -117,7 +117,7 @@ Partial Public Class MainForm
                 NextMachineButton.Enabled = True
                 ContactGroupBox.Visible = False
             End If
-            If _isDirty = False Then
+            If _guessMade = False Then
                 ApplyButton.BackColor = _defaultColor
                 ClearButton.BackColor = _defaultColor
                 PrintButton.BackColor = _defaultColor
@@ -179,7 +179,7 @@ Partial Public Class MainForm
             str = "INSERT INTO GAME VALUES (" & AppSettings.RoundNumber & "," & AppSettings.GameNumber - 1 & "," & guess & "," & AppSettings.[Shared].Confidence & "," & _coinsLeft & "," & _savedTotal & ")"
             Database.ExecuteUpdate(str)
             ' The six guess buttons stay disabled after a guess. The bet handlers turn them back
-            ' on only while _isDirty is False.
+            ' on only while _guessMade is False.
             ApplyButton.Enabled = False
             ClearButton.Enabled = False
             PrintButton.Enabled = False
@@ -187,7 +187,7 @@ Partial Public Class MainForm
             ImportButton.Enabled = False
             HelpButton.Enabled = False
             NextGameButton.Enabled = True
-            _isDirty = True
+            _guessMade = True
             SearchTextBox.Text = _coinsLeft
             If AppSettings.RoundNumber > 0 Then
                 ' Average banked per round, e.g. _savedTotal 1200 over RoundNumber 8 shows "150.0".
@@ -203,14 +203,14 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' All three grid loaders return at once while _isLoaded is True, and they show KAT or GAME
+    ''' All three grid loaders return at once while _batchRunning is True, and they show KAT or GAME
     ''' newest first.
     ''' </summary>
     Private Sub LoadGameGrid()
         Dim table As New DataTable
         Dim str As String
         Try
-            If _isLoaded = True Then
+            If _batchRunning = True Then
                 Exit Sub
             End If
             str = "SELECT * FROM GAME WHERE PNO>0 ORDER BY PNO DESC"
@@ -235,7 +235,7 @@ Partial Public Class MainForm
 
     Private Sub OnPaintGrid(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Try
-            If _isLoaded = True Then
+            If _batchRunning = True Then
                 Exit Sub
             End If
             ' Repainting is skipped when GameLimit is above 10000 and GameNumber differs from it.
@@ -258,7 +258,7 @@ Partial Public Class MainForm
         Me.Close()
     End Sub
 
-    Private Sub OnOpenDetailsClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ProbabilityTableMenuItem.Click
+    Private Sub OpenProbabilityTable(ByVal sender As Object, ByVal e As System.EventArgs) Handles ProbabilityTableMenuItem.Click
         Try
             Dim detailsForm As New ProbabilityTableForm
             detailsForm.StartPosition = FormStartPosition.CenterScreen
@@ -280,7 +280,7 @@ Partial Public Class MainForm
         Dim chartWidth As Integer
         Dim originX As Integer
         Try
-            If _isLoaded = True Then
+            If _batchRunning = True Then
                 Exit Sub
             End If
             i = 1
@@ -416,7 +416,7 @@ Partial Public Class MainForm
         End Try
     End Sub
 
-    Private Sub OnShowStatusClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles NextMachineButton.Click
+    Private Sub OnNextMachineClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles NextMachineButton.Click
         Try
             ContactGroupBox.Visible = True
             If LicenseCode = 323 Then
@@ -434,7 +434,7 @@ Partial Public Class MainForm
         Dim str As String
         Dim str2 As String
         Try
-            GameState.Title = "K"
+            GameState.Player = "K"
             ' The reason text written to KAT depends on whether GameNumber reached 8000.
             If AppSettings.GameNumber >= 8000 Then
                 str = "完走"
@@ -456,21 +456,21 @@ Partial Public Class MainForm
             LoadPlayerHistory()
             NextMachineButton.Enabled = False
             attempt = 0
-            ' The rival plays at index 1000 for up to 11 calls, with attempt running 1 to 11. It
+            ' The rival plays 1000 games a call for up to 11 calls, with attempt running 1 to 11. It
             ' stops early once GameState is marked finished.
             Do
                 If GameState.Finished = True Then
                     Exit Do
                 End If
-                _selectedIndex = 1000
-                PlaySpins(1, _selectedIndex)
+                _gameStep = 1000
+                PlaySpins(1, _gameStep)
                 attempt += 1
             Loop While attempt <= 10
-            ' Finished and Title are reset so the player's next round does not start finished or
+            ' Finished and Player are reset so the player's next round does not start finished or
             ' as "K".
             GameState.Finished = False
-            GameState.Title = "P"
-            If _isLoaded = False Then
+            GameState.Player = "P"
+            If _batchRunning = False Then
                 LoadRivalHistory()
                 Me.Refresh()
             End If
@@ -495,11 +495,11 @@ Partial Public Class MainForm
             AppSettings.LastBonusGame = 0
             AppSettings.BonusGameNumber = 0
             AppSettings.ChanceMissCount = 0
-            _itemCount = 0
+            _chanceGameTotal = 0
             _chanceSpinCount = 0
             AppSettings.OddBellBaseline = 0
             AppSettings.EvenBellBaseline = 0
-            GameState.Title = "P"
+            GameState.Player = "P"
             GameState.Finished = False
         Catch ex As System.Exception
             ShowError(ex)
@@ -513,7 +513,7 @@ Partial Public Class MainForm
             ' TRUNCATE goes through Logger because WriteToLogger routes every KAT write there for the
             ' whole run.
             Logger.ExecuteCommand("TRUNCATE TABLE KAT")
-            CurrentSetting = "0"
+            JudgeValue = "0"
             AppSettings.WriteToLogger = True
             Dim trial As Double = 1
             Do
@@ -526,20 +526,20 @@ Partial Public Class MainForm
                 AppSettings.LastBonusGame = 0
                 AppSettings.BonusGameNumber = 0
                 AppSettings.ChanceMissCount = 0
-                _itemCount = 0
+                _chanceGameTotal = 0
                 AppSettings.PlayerTotal = 0
                 AppSettings.RivalTotal = 0
-                ' _isLoaded = True makes the grid loaders and chart drawing return at once during
+                ' _batchRunning = True makes the grid loaders and chart drawing return at once during
                 ' the 20000 rounds. Nothing in this method sets it back.
-                _isLoaded = True
+                _batchRunning = True
                 roundNo = 1
                 Do
                     ' Each simulated round is one small bet followed by a full rival round.
                     AppSettings.GameNumber = 1
                     AppSettings.OddBellBaseline = 0
                     AppSettings.EvenBellBaseline = 0
-                    _selectedIndex = 100
-                    PlaySpins(1, _selectedIndex)
+                    _gameStep = 100
+                    PlaySpins(1, _gameStep)
                     PlayRivalRound()
                     roundNo += 1
                 Loop While roundNo <= 20000
@@ -558,7 +558,7 @@ Partial Public Class MainForm
         Dim table As New DataTable
         Dim str As String
         Try
-            If _isLoaded = True Then
+            If _batchRunning = True Then
                 Exit Sub
             End If
             str = "SELECT PNO,GNO,COIN,TCOIN,CONF,REASON FROM KAT WHERE PLAYER='P' ORDER BY LNO DESC"
@@ -584,7 +584,7 @@ Partial Public Class MainForm
         Dim table As New DataTable
         Dim str As String
         Try
-            If _isLoaded = True Then
+            If _batchRunning = True Then
                 Exit Sub
             End If
             If LicenseCode = 323 Then

@@ -4,7 +4,6 @@ Imports System.ComponentModel
 Imports System.Windows.Forms
 Imports System.Drawing
 Imports System.Data.OleDb
-Imports ut.Extensions.Window.SetTitle
 
 Partial Public Class MainForm
     Inherits System.Windows.Forms.Form

@@ -93,7 +93,7 @@ Partial Public Class MainForm
             AppSettings.GameLimit = CInt(Me.TextBox1.Text)
             ' One power of ten below the entered count's length, e.g. "8000" gives 1000. Used by
             ' RefreshDisplay to set how often it updates.
-            _selectedIndex = CInt(10 ^ (Me.TextBox1.Text.Length - 1))
+            _gameStep = CInt(10 ^ (Me.TextBox1.Text.Length - 1))
             AppSettings.KeepReelLog = Me.EnableCheckBox.Checked
             Call AdvanceGame(pcnt)
             Call PlaySpins(1, AppSettings.GameLimit)
@@ -110,7 +110,7 @@ Partial Public Class MainForm
         Try
 
             _gameMode = "TR"
-            _isDirty = False
+            _guessMade = False
             AppSettings.[Shared].IsSeeded = False
             Me.NextGameButton.Enabled = False
             Me.TrainerBet100Button.Enabled = True
@@ -144,9 +144,9 @@ Partial Public Class MainForm
                     AppSettings.[Shared].Confidence = 1
             End Select
             Call AdvanceGame(CInt(AppSettings.[Shared].Confidence))
-            ' _isDirty was cleared above, so the buttons are re-enabled only if AdvanceGame left
+            ' _guessMade was cleared above, so the buttons are re-enabled only if AdvanceGame left
             ' it False.
-            If _isDirty = False Then
+            If _guessMade = False Then
                 Me.ApplyButton.BackColor = _defaultColor
                 Me.ClearButton.BackColor = _defaultColor
                 Me.PrintButton.BackColor = _defaultColor
@@ -243,7 +243,7 @@ Partial Public Class MainForm
                     Exit Sub
                 End If
                 If AppSettings.[Shared].CurrentMode = "RC" Then
-                    _itemCount = _itemCount + 1
+                    _chanceGameTotal = _chanceGameTotal + 1
                     _chanceSpinCount = _chanceSpinCount + 1
                     ' _chanceSpinCount is reset to 0 at every bonus. The 51st spin counted while
                     ' CurrentMode is "RC" sets Mode to "N".
@@ -322,7 +322,7 @@ Partial Public Class MainForm
                 End If
                 If _gameMode = "KA" And Not GameState.Finished Then
                     GameState.CheckRules()
-                    If GameState.Finished And GameState.Title = "K" Then
+                    If GameState.Finished And GameState.Player = "K" Then
                         Exit For
                     End If
                 End If
@@ -369,13 +369,13 @@ Partial Public Class MainForm
         Dim shouldRefresh As Boolean = False
         table = New LifeTable
         Try
-            ' While _isLoaded is True no display field is updated.
-            If _isLoaded Then
+            ' While _batchRunning is True no display field is updated.
+            If _batchRunning Then
                 Exit Sub
             End If
-            ' _selectedIndex / 10 is one hundredth of the entered count's magnitude, e.g. "8000"
+            ' _gameStep / 10 is one hundredth of the entered count's magnitude, e.g. "8000"
             ' gives 1000 / 10 = 100. This is only reached on multiples of 100, from PlaySpins.
-            If AppSettings.GameNumber Mod (_selectedIndex / 10) = 0 Or AppSettings.GameNumber Mod 10000 = 0 Or AppSettings.GameNumber = AppSettings.GameLimit Then
+            If AppSettings.GameNumber Mod (_gameStep / 10) = 0 Or AppSettings.GameNumber Mod 10000 = 0 Or AppSettings.GameNumber = AppSettings.GameLimit Then
                 shouldRefresh = True
             End If
             If shouldRefresh Then
@@ -402,7 +402,7 @@ Partial Public Class MainForm
                 Me.TextBox21.Text = FormatRatio(Format(AppSettings.BonusGameNumber * 1.0 / AppSettings.[Shared].BonusPayoutHits(3) * 1.0, "0.00"))
                 Me.TextBox22.Text = AppSettings.ChanceMissCount
                 ' Spins in chance mode per miss ("X") during chance mode.
-                Me.TextBox23.Text = FormatRatio(Format(_itemCount * 1.0 / AppSettings.ChanceMissCount * 1.0, "0.00"))
+                Me.TextBox23.Text = FormatRatio(Format(_chanceGameTotal * 1.0 / AppSettings.ChanceMissCount * 1.0, "0.00"))
                 Me.NameTextBox.Text = AppSettings.PlayerTotal
                 Me.EmailTextBox.Text = AppSettings.RivalTotal
                 If AppSettings.GameNumber > 0 Then
@@ -412,7 +412,7 @@ Partial Public Class MainForm
                 Else
                     Me.TextBox25.Text = 0
                 End If
-                If _gameMode = "KA" And Not _isLoaded Then
+                If _gameMode = "KA" And Not _batchRunning Then
                     Me.NameTextBox.Text = AppSettings.PlayerTotal
                     Me.EmailTextBox.Text = AppSettings.RivalTotal
                     If AppSettings.RoundNumber >= 20 Then

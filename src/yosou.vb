@@ -3,7 +3,7 @@ Public Class GameRound
 
     Private judgeText As String '判定理由
     Private owner As MainForm    'データ保持クラス
-    Public Title As String    '表示文字
+    Public Player As String    '打ち手 (P: Player, K: 勝男くん)
     Public Dice As New ArrayList    '乱数リスト
     Public Finished As Boolean    '出力条件は満たしているか
     Public RowMain, RowB, RowSc, RowThird, RowFourth As ArrayList   '平均出玉系
@@ -106,9 +106,9 @@ Public Class GameRound
 
                             'もし軽微であれば表示
                             If value < 43 Then
-                                ' CurrentSetting is set before StoreResult so this formatted value
+                                ' JudgeValue is set before StoreResult so this formatted value
                                 ' reaches C1.
-                                .CurrentSetting = Format(value, "0.0")
+                                .JudgeValue = Format(value, "0.0")
                                 Me.judgeText = "区間B"
                                 Call Me.StoreResult(Me.judgeText)
                             End If
@@ -128,7 +128,7 @@ Public Class GameRound
 
                             'もし軽微であれば表示
                             If value < 43 Then
-                                .CurrentSetting = Format(value, "0.0")
+                                .JudgeValue = Format(value, "0.0")
                                 Me.judgeText = "区間B"
                                 Call Me.StoreResult(Me.judgeText)
                             End If
@@ -262,7 +262,7 @@ Public Class GameRound
                         AppSettings.RivalTotal = AppSettings.RivalTotal + AppSettings.Balance
                         str = "INSERT INTO KAT (PLAYER,PNO,GNO,COIN,TCOIN,CONF,REASON,PARAM,C1) VALUES "
                         str = str & "('K'" & "," & CStr(AppSettings.RoundNumber) & "," & CStr(AppSettings.GameNumber) & "," & CStr(AppSettings.Balance) & "," & CStr(AppSettings.RivalTotal) & "," & AppSettings.[Shared].Confidence & _
-                        ",'" & Replace(Me.judgeText, "'", "''") & "'" & "," & CStr(AppSettings.TrialNumber) & ",'" & Replace(Me.owner.CurrentSetting, "'", "''") & "')"
+                        ",'" & Replace(Me.judgeText, "'", "''") & "'" & "," & CStr(AppSettings.TrialNumber) & ",'" & Replace(Me.owner.JudgeValue, "'", "''") & "')"
 
                     End If
 
@@ -418,11 +418,11 @@ Public Class GameRound
         Try
 
             '先ず非の記載があれば除去
-            If InStr(Me.owner.CurrentSetting.ToString, "非") > 0 Then
+            If InStr(Me.owner.JudgeValue.ToString, "非") > 0 Then
 
-                ' CurrentSetting is written into C1, so any text containing "非" is stored as
+                ' JudgeValue is written into C1, so any text containing "非" is stored as
                 ' "N/A".
-                Me.owner.CurrentSetting = "N/A"
+                Me.owner.JudgeValue = "N/A"
             End If
 
             'kat格納
